@@ -1,0 +1,59 @@
+Option Explicit On
+
+Module modMain
+
+    <STAThread()> _
+    Public Sub Main()
+        Dim myform As New frmApplication
+        CheckStartup(myform)
+        Application.Run(myform)
+
+    End Sub
+    Public Sub CheckStartup(ByRef myform As frmApplication)
+        ' Any exception skips every remaining step, so the flag, buttons and timer change only
+        ' after a complete load.
+        Try
+            Dim stmpName As String
+            Dim i As Integer
+            Dim len_Renamed As Integer
+            ' user specified a document to open at startup
+            stmpName = Environment.CommandLine.ToString
+            len_Renamed = Len(stmpName)
+            i = InStr(stmpName, ".exe", CompareMethod.Text)
+            ' Skips the four characters of ".exe" and the three characters after them.
+            stmpName = Mid(stmpName, i + 7, len_Renamed)
+            i = InStr(stmpName, ".vta", CompareMethod.Text)
+            ' Keeps characters 2 through i+3, ending at the final "a" of ".vta"; with ".vta" at
+            ' 12, characters 2 to 15 remain.
+            stmpName = Mid(stmpName, 2, i + 2)
+            stmpName = Trim(stmpName)
+            LoadApplicationData(stmpName.ToString)
+            myform.UpdateFormWithApp()
+            myform.UpdateCalculatedData()
+            bApplicationChangesMade = False
+            myform.btnDatabaseStore.Enabled = False
+            myform.ToolBar1.Buttons(6).Enabled = False
+            myform.Timer1.Enabled = True
+
+        Catch
+        End Try
+    End Sub
+    Public Sub ShowCustomerInformation(ByVal CustomerAction As Integer)
+
+        Dim myCustomer As frmCustomer
+
+        If CustomerAction = 0 Then
+            myCustomer = New frmCustomer("0")
+        ElseIf cCustomer.CustomerIndex.ToString = "" Or CustomerAction = -1 Then
+            myCustomer = New frmCustomer("")
+        Else
+            myCustomer = New frmCustomer(cCustomer.CustomerIndex.ToString)
+        End If
+        ' Action 0 opens with index "0" and advances with nextCustomer; -1 or an empty index opens
+        ' with "".
+        If CustomerAction = 0 Then myCustomer.nextCustomer()
+        myCustomer.ShowDialog()
+        ' A form shown with ShowDialog is not disposed on close, so it is disposed here.
+        myCustomer.Dispose()
+    End Sub
+End Module
