@@ -23,7 +23,7 @@ Partial Public Class frmSpecifyMeter
 
             'Set process fluid
             cboM22ProcessFluid.Text = GetComboData(dsDataSetM22Features, "ProcessFluid", cSpecMeter.ProcessFluid.ToString)
-            i = InStr(cSpecMeter.ProbeLength_MeterSize.ToString, "-", 1)
+            i = InStr(cSpecMeter.ProbeLength_MeterSize.ToString, "-", CompareMethod.Text)
             ' Only the first two characters of ProbeLength_MeterSize are used as the size order
             ' code.
             cboM22Size.Text = GetComboData(dsDataSetM22Features, "Size", Mid(cSpecMeter.ProbeLength_MeterSize.ToString, 1, 2))
@@ -31,8 +31,8 @@ Partial Public Class frmSpecifyMeter
             cboM22Flange.Text = GetComboData(dsDataSetM22Features, "Flange", cSpecMeter.ProcessConnection_Flange.ToString)
             ' The mounting combo is set only when the code starts with "L" or "2". Otherwise the
             ' combo keeps whatever text it already had.
-            If Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "L" And _
-                Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "2" Then
+            If Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "L" And _
+                Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "2" Then
 
             Else
                 cboM22ElectronicsMounting.Text = GetComboData(dsDataSetM22Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting.ToString)
@@ -68,8 +68,8 @@ Partial Public Class frmSpecifyMeter
             cboM23ProcessFluid.Text = GetComboData(dsDataSetM23Features, "ProcessFluid", cSpecMeter.ProcessFluid.ToString)
             cboM23ProbeLength.Text = GetComboData(dsDataSetM23Features, "ProbeLength", cSpecMeter.ProbeLength_MeterSize.ToString)
 
-            If Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "L" And _
-                           Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "2" Then
+            If Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "L" And _
+                           Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "2" Then
 
             Else
                 cboM23ElectronicsMounting.Text = GetComboData(dsDataSetM23Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting.ToString)
@@ -628,8 +628,8 @@ Partial Public Class frmSpecifyMeter
             Catch
                 ' Text that fails to parse but starts with "R" or "3" is left as typed, without
                 ' being stored to the meter. Any other unparsable text is cleared.
-                If Left(txtM23ElectronicsMounting.Text.ToString, 1) = "R" Or _
-                           Left(txtM23ElectronicsMounting.Text.ToString, 1) = "3" Then
+                If Strings.Left(txtM23ElectronicsMounting.Text.ToString, 1) = "R" Or _
+                           Strings.Left(txtM23ElectronicsMounting.Text.ToString, 1) = "3" Then
                 Else
                     MsgBox("Value entered was not in the correct format." & Chr(Keys.Return) _
                            & "Check the format.", _

@@ -4,10 +4,24 @@ Module modMain
 
     <STAThread()> _
     Public Sub Main()
+        InitializeGlobals()
         Dim myform As New frmApplication
         CheckStartup(myform)
         Application.Run(myform)
 
+    End Sub
+    ''' <summary>
+    ''' Creates the globals that modGlobals leaves Nothing and fills the unit and meter tables from
+    ''' the data that ships with the program.
+    ''' </summary>
+    Public Sub InitializeGlobals()
+        cApplication = New clsApplicationInfo
+        cDefaults = New clsDefaults
+        cCustomer = New clsCustomer
+        colSizedMeters = New Collection
+        colSpecifiedMeters = New Collection
+        LoadUnitTables()
+        LoadMeterTables()
     End Sub
     Public Sub CheckStartup(ByRef myform As frmApplication)
         ' Any exception skips every remaining step, so the flag, buttons and timer change only

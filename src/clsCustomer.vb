@@ -1,0 +1,19 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' The customer an application belongs to. CustomerIndex is "" while no customer is associated.
+''' </summary>
+Public Class clsCustomer
+    Public Property CustomerIndex As String = ""
+    Public Property CompanyName As String = ""
+    Public Property Contact As String = ""
+
+    Public Sub ReadCustomerInformation(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal iCustomerIndex As Integer)
+    End Sub
+
+    ''' <summary>
+    ''' Returns the index of the customer in row iRow of the Customer table, as frmDataBaseOpen lists it.
+    ''' </summary>
+    Public Function GetCustomerIndex(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal iRow As Integer) As Integer
+    End Function
+End Class

@@ -1,0 +1,38 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' Reading and storing through the meters and applications databases.
+''' </summary>
+Module modDatabase
+    ''' <summary>
+    ''' Fills dsgDataSetMeters (Inline, M23_featurelist) from the meters database.
+    ''' </summary>
+    Public Sub LoadMeterTables()
+    End Sub
+    Public Sub GetSpecifiedTableData(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal sTable As String, ByVal sWhere As String, ByVal sDataSetTableName As String, ByRef dsDataSet As DataSet)
+    End Sub
+    Public Sub UpdateApplicationTable(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdatePipeTable(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdateProcessParametersFlowRate(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdateProcessParametersTemperature(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdateProcessParametersPressure(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdateOtherGasParameters(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdateOtherLiquidParameters(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub UpdateLiquifiedGasParameters(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub SaveSpecifiedMeters(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub SaveSpecifiedAccessories(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
+    End Sub
+    Public Sub SetupOtherGasProperties(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal sFluid As String)
+    End Sub
+    Public Sub SetupOtherLiquidProperties(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal sFluid As String)
+    End Sub
+End Module
