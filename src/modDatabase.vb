@@ -4,6 +4,10 @@ Imports System.Data.OleDb
 ''' Reading and storing through the meters and applications databases.
 ''' </summary>
 Module modDatabase
+    ' The meters and applications databases beside the executable; a test may point them elsewhere.
+    Public sMetersConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.Combine(Application.StartupPath, "Data", "Meters.db")
+    Public sApplicationsConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.Combine(Application.StartupPath, "Data", "Applications.db")
+
     ''' <summary>
     ''' Fills dsgDataSetMeters (Inline, M23_featurelist) from the meters database.
     ''' </summary>
