@@ -69,34 +69,27 @@ Public Class SizingTests
     End Sub
 
     ''' <summary>
-    ''' CheckVelocity's warning for a bore in mm at a velocity in ft/sec (given to it in m/sec).
+    ''' CheckVelocity's liquid and gas limits, for a bore in mm at a velocity in ft/sec (given in
+    ''' m/sec); the gas low test takes the minimum condition's density (0.075 lb/ft^3), not the
+    ''' maximum's.
     ''' </summary>
-    Private Shared Function Check(ByVal dblBoreMm As Double, ByVal dblFeetPerSecond As Double) As String
-        Dim cMeters As New clsSizedMeters("MODEL_M22")
-        Dim sWarning As String = CheckVelocity(New clsPipeData With {.PipeInsideDiameter = dblBoreMm, .ApplicationPipeUnits = "mm", .PipeVelocityValue = dblFeetPerSecond * 0.3048, .PipeVelocityUnit = "m/sec"}, cMeters)
-        Assert.Equal(sWarning = "", cMeters.ApplicationSuitability)
-        Return sWarning
-    End Function
-
-    <Fact>
-    Public Sub CheckVelocityLiquidLimits()
-        SetApplication("Water", "gal/min", {1, 1, 1}, 999.552, 1)
-        Assert.Equal("Velocity Low", Check(50.8, 0.9))
-        Assert.Equal("", Check(50.8, 10))
-        Assert.Equal("Velocity High", Check(50.8, 31))
-    End Sub
-
-    <Fact>
-    Public Sub CheckVelocityGasDiameterClausesAndLowTestOnMinimumDensity()
-        SetApplication("Other Gas", "SCF/min", {1, 1, 1}, 1.2014, 0.018)
+    <Theory>
+    <InlineData("Water", 50.8, 0.9, "Velocity Low")>
+    <InlineData("Water", 50.8, 10, "")>
+    <InlineData("Water", 50.8, 31, "Velocity High")>
+    <InlineData("Other Gas", 50.8, 18, "Velocity Low")>
+    <InlineData("Other Gas", 50.8, 20, "")>
+    <InlineData("Other Gas", 50.8, 290, "")>
+    <InlineData("Other Gas", 50.8, 310, "Velocity High")>
+    <InlineData("Other Gas", 22.86, 240, "")>
+    <InlineData("Other Gas", 22.86, 260, "Velocity High")>
+    <InlineData("Other Gas", 12.7, 180, "Velocity High")>
+    Public Sub CheckVelocityLimits(ByVal sFluidType As String, ByVal dblBoreMm As Double, ByVal dblFeetPerSecond As Double, ByVal sExpected As String)
+        SetApplication(sFluidType, "gal/min", {1, 1, 1}, 1.2014, 0.018)
         cApplication.cProcessCondMax.DensityValue = 50
-        Assert.Equal("Velocity Low", Check(50.8, 18))
-        Assert.Equal("", Check(50.8, 20))
-        Assert.Equal("", Check(50.8, 290))
-        Assert.Equal("Velocity High", Check(50.8, 310))
-        Assert.Equal("Velocity High", Check(22.86, 260))
-        Assert.Equal("", Check(22.86, 240))
-        Assert.Equal("Velocity High", Check(12.7, 180))
+        Dim cMeters As New clsSizedMeters("MODEL_M22")
+        Assert.Equal(sExpected, CheckVelocity(New clsPipeData With {.PipeInsideDiameter = dblBoreMm, .ApplicationPipeUnits = "mm", .PipeVelocityValue = dblFeetPerSecond * 0.3048, .PipeVelocityUnit = "m/sec"}, cMeters))
+        Assert.Equal(sExpected = "", cMeters.ApplicationSuitability)
     End Sub
 
     <Fact>
