@@ -12,8 +12,19 @@ Module modDatabase
     ''' Fills dsgDataSetMeters (Inline, M23_featurelist) from the meters database.
     ''' </summary>
     Public Sub LoadMeterTables()
+        Dim con As New OleDbConnection(sMetersConnectionString)
+        Dim da As New OleDbDataAdapter
+        GetSpecifiedTableData(con, da, "Inline", "", "Inline", dsgDataSetMeters)
+        GetSpecifiedTableData(con, da, "m23_featurelist", "", "M23_featurelist", dsgDataSetMeters)
     End Sub
+
+    ''' <summary>
+    ''' Replaces the rows of table sDataSetTableName of dsDataSet with "SELECT * FROM sTable sWhere".
+    ''' </summary>
     Public Sub GetSpecifiedTableData(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal sTable As String, ByVal sWhere As String, ByVal sDataSetTableName As String, ByRef dsDataSet As DataSet)
+        If dsDataSet.Tables.Contains(sDataSetTableName) Then dsDataSet.Tables(sDataSetTableName).Clear()
+        da.SelectCommand = New OleDbCommand("SELECT * FROM " & sTable & " " & sWhere, con)
+        da.Fill(dsDataSet, sDataSetTableName)
     End Sub
     Public Sub UpdateApplicationTable(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter)
     End Sub
