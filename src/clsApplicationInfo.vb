@@ -23,6 +23,13 @@ Public Class clsApplicationInfo
     ''' lists it, and the customer it is associated with.
     ''' </summary>
     Public Sub GetApplicationInformation(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal iRow As Integer)
+        Dim drRow As DataRow = ReadTable(con, da, "SELECT * FROM Application ORDER BY ApplicationIndex").Rows(iRow)
+        ApplicationIndex = drRow("ApplicationIndex")
+        ApplicationName = drRow("ApplicationName")
+        ApplicationFluidType = drRow("ApplicationFluidType")
+        ApplicationFluid = drRow("ApplicationFluid")
+        cCustomer.CustomerIndex = drRow("CustomerIndex").ToString
+        cCustomer.CompanyName = drRow("CompanyName")
     End Sub
 End Class
 
@@ -42,6 +49,12 @@ Public Class clsPipeData
     Public Property PipeVelocityUnit As String = "ft/sec"
 
     Public Sub GetApplicationPipeInformation(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal iApplicationIndex As Integer)
+        Dim drRow As DataRow = ReadTable(con, da, "SELECT * FROM AppPipe WHERE ApplicationIndex = ?", iApplicationIndex).Rows(0)
+        ApplicationPipeType = drRow("ApplicationPipeType")
+        ApplicationPipeOD = drRow("ApplicationPipeOD")
+        DIN_Number = drRow("DIN_Number")
+        PipeInsideDiameter = drRow("PipeInsideDiameter")
+        ApplicationPipeUnits = drRow("ApplicationPipeUnits")
     End Sub
 End Class
 
@@ -68,5 +81,15 @@ Public Class clsProcessCondition
     ''' Reads condition iCondition (1 minimum, 2 nominal, 3 maximum) of a stored application.
     ''' </summary>
     Public Sub GetApplicationProcessParameters(ByRef con As OleDbConnection, ByRef da As OleDbDataAdapter, ByVal iApplicationIndex As Integer, ByVal iCondition As Integer)
+        Dim drRow As DataRow = ReadTable(con, da, "SELECT * FROM AppFlowRate JOIN AppTemperature USING (ApplicationIndex, Condition) JOIN AppPressure USING (ApplicationIndex, Condition) WHERE ApplicationIndex = ? AND Condition = ?", iApplicationIndex, iCondition).Rows(0)
+        FlowRateValue = drRow("FlowRateValue")
+        FlowRateUnit = drRow("FlowRateUnit")
+        FlowRateTime = drRow("FlowRateTime")
+        FlowRateType = CInt(drRow("FlowRateType"))
+        PressureValue = drRow("PressureValue")
+        PressureUnit = drRow("PressureUnit")
+        TemperatureValue = drRow("TemperatureValue")
+        TemperatureUnit = drRow("TemperatureUnit")
+        SetDensityViscosity(Me, drRow)
     End Sub
 End Class

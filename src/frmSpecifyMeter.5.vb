@@ -385,9 +385,9 @@ Partial Public Class frmSpecifyMeter
             cApplication.cProcessCondMax.GetApplicationProcessParameters(OleDbConNewApps, OleDbDaNewApps, cApplication.ApplicationIndex, 3)
 
 
-            If cApplication.ApplicationName = "Other Gas" Then
+            If cApplication.ApplicationFluidType = "Other Gas" Then
                 SetupOtherGasProperties(OleDbConNewAppUpdate, OleDbDaOtherLiquids, cApplication.ApplicationFluid)
-            ElseIf cApplication.ApplicationName = "Other Liquid" Then
+            ElseIf cApplication.ApplicationFluidType = "Other Liquid" Then
                 SetupOtherLiquidProperties(OleDbConNewAppUpdate, OleDbDaOtherLiquids, cApplication.ApplicationFluid)
             End If
 
