@@ -3,7 +3,7 @@
 CREATE TABLE m22_featurelist (featurenumber INTEGER, code INTEGER, description TEXT, ordercode TEXT);
 CREATE TABLE m23_featurelist (featurenumber INTEGER, code INTEGER, description TEXT, ordercode TEXT);
 CREATE TABLE Accessories (ItemNumber INTEGER, "Index" INTEGER, ordercode TEXT, description TEXT);
-CREATE TABLE Inline (name TEXT, InsideDia REAL);
+CREATE TABLE Inline (name TEXT, InsideDia DOUBLE);
 
 INSERT INTO m22_featurelist VALUES
 (0, 0, 'In-line Multi-Parameter Vortex Flow Meter', 'DVH'),
