@@ -36,14 +36,17 @@ Public Class frmDataBaseOpen
         Me.AcceptButton = Me.btnOpen
         Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(592, 328)
-        Me.Controls.AddRange(New Control() {Me.DataGrid1, Me.btnOpen, Me.btnCancel})
+        ' The buttons come first in tab order: Mono's DataGrid throws when it takes the focus while
+        ' its table has no rows.
+        Me.Controls.AddRange(New Control() {Me.btnOpen, Me.btnCancel, Me.DataGrid1})
         Me.StartPosition = FormStartPosition.CenterParent
         Me.Text = "Open from Database"
         Me.ResumeLayout(False)
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpen.Click
-        If DataGrid1.CurrentRowIndex < 0 Then Exit Sub
+        ' With no rows there is nothing to choose (Mono's CurrentRowIndex is then 0, not -1).
+        If CType(DataGrid1.DataSource, DataTable).Rows.Count = 0 Then Exit Sub
         btnOpen.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
