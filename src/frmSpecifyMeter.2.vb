@@ -43,12 +43,12 @@ Partial Public Class frmSpecifyMeter
         End If
     End Sub
 
-    Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
         Dim AboutForm As New frmAbout
         AboutForm.ShowDialog()
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 

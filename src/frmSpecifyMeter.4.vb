@@ -183,7 +183,7 @@ Partial Public Class frmSpecifyMeter
     ''' <summary>
     ''' Releases the accessory datasets and drops the meter reference when the form closes.
     ''' </summary>
-    Private Sub frmSpecifyMeter_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmSpecifyMeter_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         dsMeterAccessories.Dispose()
         dsSelectedAccessories.Dispose()
         cCurrentlySpecifiedMeter = Nothing
@@ -208,14 +208,14 @@ Partial Public Class frmSpecifyMeter
             CStr(cCurrentlySpecifiedMeter.AvailableAccessories.Tables(0).Rows(CInt(dgAvailableAccessories.CurrentRowIndex)).Item("ordercode"))
         sProcessFluid = drNewAccessoryRow.Item("OrderCode")
 
-        ' A meter whose ProcessFluid is "00" takes only A1 or A2, and any other takes only A3 or
+        ' A V only meter (ProcessFluid V_METER) takes only A1 or A2, and any other takes only A3 or
         ' A4. A rejected row was never added, so both lists stay as they were.
-        If (CStr(drNewAccessoryRow.Item("OrderCode")) = "A3" And cCurrentlySpecifiedMeter.ProcessFluid = "00") Or _
-            (CStr(drNewAccessoryRow.Item("OrderCode")) = "A4" And cCurrentlySpecifiedMeter.ProcessFluid = "00") Then
+        If (CStr(drNewAccessoryRow.Item("OrderCode")) = "A3" And cCurrentlySpecifiedMeter.ProcessFluid = V_METER) Or _
+            (CStr(drNewAccessoryRow.Item("OrderCode")) = "A4" And cCurrentlySpecifiedMeter.ProcessFluid = V_METER) Then
             MessageBox.Show("Please select order code A1 or A2 for a V only meter.", "Available Accessories")
             Exit Sub
-        ElseIf (CStr(drNewAccessoryRow.Item("OrderCode")) = "A1" And cCurrentlySpecifiedMeter.ProcessFluid <> "00") Or _
-            (CStr(drNewAccessoryRow.Item("OrderCode")) = "A2" And cCurrentlySpecifiedMeter.ProcessFluid <> "00") Then
+        ElseIf (CStr(drNewAccessoryRow.Item("OrderCode")) = "A1" And cCurrentlySpecifiedMeter.ProcessFluid <> V_METER) Or _
+            (CStr(drNewAccessoryRow.Item("OrderCode")) = "A2" And cCurrentlySpecifiedMeter.ProcessFluid <> V_METER) Then
             MessageBox.Show("Please select order code A3 or A4 for a VT, VTP, or Energy meter.", "Available Accessories")
             Exit Sub
         End If

@@ -183,7 +183,7 @@ Partial Public Class frmSpecifyMeter
         Return bCollected
     End Function
 
-    Private Sub frmSpecifyMeter_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmSpecifyMeter_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         '*MODIFIED*08/17/2011
         StatusBar1.Panels(0).Text = iMeterIndex & " of " & colSpecifiedMeters.Count
         '*ADDED*08/17/2011
@@ -213,10 +213,11 @@ Partial Public Class frmSpecifyMeter
         gbModelM23.Text = "Dalvetos Model DVE"
         mnuSizingHelp.Text = "Dalvetos Sizing Help..."
         ' Both icon files must exist in the Icons folder beside the executable, or loading the
-        ' form throws.
-        iconFilePath = System.Windows.Forms.Application.StartupPath & "\Icons\SpecifyMeter.ico"
+        ' form throws. Path.Combine puts the platform's separator in (New Bitmap fails on a
+        ' backslash path under Mono).
+        iconFilePath = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Icons", "SpecifyMeter.ico")
         Icon = New System.Drawing.Icon(iconFilePath)
-        iconFilePath = System.Windows.Forms.Application.StartupPath & "\Icons\MeterSmall.ico"
+        iconFilePath = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Icons", "MeterSmall.ico")
         mpsIcon = New Bitmap(iconFilePath.ToString)
         ' RemoveAt(20) needs at least 21 images or it throws. Add appends, so the meter icon ends
         ' up at the last index, not at index 20.
@@ -331,11 +332,11 @@ Partial Public Class frmSpecifyMeter
         End Try
     End Sub
 
-    Private Sub btnCustomer_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnCustomer_Click(sender As System.Object, e As System.EventArgs) Handles btnCustomer.Click
         Call ShowCustomerInformation(1)
     End Sub
 
-    Private Sub btnDatabaseLoad_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDatabaseLoad_Click(sender As System.Object, e As System.EventArgs) Handles btnDatabaseLoad.Click
         Dim toOpen As MsgBoxResult
         If bApplicationChangesMade = True Then
             toOpen = MsgBox("The application has changes." & vbCr & "Save these changes to the database?", MsgBoxStyle.YesNo, "Save Changes")
@@ -397,7 +398,7 @@ Partial Public Class frmSpecifyMeter
 
     End Function
 
-    Private Sub btnDatabaseStore_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDatabaseStore_Click(sender As System.Object, e As System.EventArgs) Handles btnDatabaseStore.Click
         StoreToDatabase()
     End Sub
 
@@ -475,7 +476,7 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
 
-    Private Sub btnPrevious_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnPrevious_Click(sender As System.Object, e As System.EventArgs) Handles btnPrevious.Click
         Dim iRevCounter As Integer
         '   Previous specified meter record
         ' where IndexNumber = iMeterIndex

@@ -139,7 +139,7 @@ Partial Public Class frmSpecifyMeter
     ''' <summary>
     ''' iMeterIndex is 1-based, like the VB Collection it walks.
     ''' </summary>
-    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim i As Integer
         Dim j As Integer
 
@@ -177,7 +177,7 @@ Partial Public Class frmSpecifyMeter
 
     End Sub
 
-    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Dim i As Integer
 
         ' An Integer argument removes by position, not by the string key given in AddToCollection.
@@ -381,7 +381,7 @@ Partial Public Class frmSpecifyMeter
         ToolBar1.Buttons.Item(6).Enabled = True
         mnuStoreToDatabase.Enabled = True
     End Sub
-    Private Sub cbDoNotPrintMeter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cbDoNotPrintMeter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDoNotPrintMeter.Click
         UpdateModelCode()
     End Sub
 
@@ -400,7 +400,7 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     ' Added 8298
-    Private Sub btnPrintSizing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrintSizing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintSizing.Click
         PrintSizingData()
     End Sub
     ''' <summary>
@@ -532,7 +532,7 @@ Partial Public Class frmSpecifyMeter
         End With
     End Sub
 
-    Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
         ' Dispatch is by the button's Tag string. A button with no Tag or an unlisted Tag does
         ' nothing.
         Dim sButtonName As String = CStr(e.Button.Tag)
@@ -549,6 +549,37 @@ Partial Public Class frmSpecifyMeter
                 mnuSaveToFile_Click(sender, e)
             Case "SizingHelp"
                 MessageBox.Show("Help files are not currently available.")
+            Case "Cut", "Copy", "Paste"
+                EditNotes(sButtonName)
+        End Select
+    End Sub
+
+    Private Sub mnuCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCut.Click
+        EditNotes("Cut")
+    End Sub
+
+    Private Sub mnuCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
+        EditNotes("Copy")
+    End Sub
+
+    Private Sub mnuPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
+        EditNotes("Paste")
+    End Sub
+
+    ''' <summary>
+    ''' Cuts, copies or pastes in the serial number or special notes box, whichever has the focus;
+    ''' the menu items and toolbar buttons are enabled only while one of them has it.
+    ''' </summary>
+    Private Sub EditNotes(ByVal sCommand As String)
+        Dim txtNotesBox As TextBox = txtSpecialNotes
+        If txtSerialNumber.Focused Then txtNotesBox = txtSerialNumber
+        Select Case sCommand
+            Case "Cut"
+                txtNotesBox.Cut()
+            Case "Copy"
+                txtNotesBox.Copy()
+            Case "Paste"
+                txtNotesBox.Paste()
         End Select
     End Sub
 
