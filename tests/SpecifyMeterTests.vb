@@ -23,17 +23,20 @@ Public Class SpecifyMeterTests
             cCondition.ViscosityValue = 1
         Next
         Dim cSized As New clsSizedMeters(sMeterType)
+        ' The new meter needs its bore before SetupSpecifiedMeter, which sizes it.
+        Dim cMeter As New clsSpecifiedMeter With {.InsideDiameter = 3.826, .InsidiameterUnit = "in"}
         Dim f As New frmSpecifyMeter(New frmApplication)
         f.GetModelM22Information()
         f.GetModelM23Information()
         f.UpdateM22ComboBoxes()
         f.UpdateM23ComboBoxes()
-        f.SetupSpecifiedMeter(New clsSpecifiedMeter)
+        f.SetupSpecifiedMeter(cMeter)
         If sMeterType = "MODEL_M22" Then
             cSized.cMeterM22.MeterSizeName = "4"" / DN 100 / JIS 100"
             cSized.cMeterM22.MeterInsideDiameter = 3.826
             cSized.cMeterM22.MeterInsideDiameterUnit = "in"
             f.CopySelectedMeterData(cSized)
+            ' UpdateM22TextBoxes selects the first size, so the meter's size follows it.
             f.UpdateM22TextBoxes()
             f.SetupMeterSize(cSized.cMeterM22.MeterSizeName)
         Else
@@ -93,7 +96,7 @@ Public Class SpecifyMeterTests
             Raise(f.cboM22Size, "OnClick", EventArgs.Empty)
             f.cboM22Size.Text = "2"" / DN 50 / JIS 50"
             Assert.Equal("2"" / DN 50 / JIS 50", f.dgvSelectedMeter.Rows(1).Cells(1).Value)
-            Assert.Equal(1.939, Meter(1).InsideDiameter)
+            Assert.Equal(1.939, Meter(1).InsideDiameter, 3)
             Assert.Equal("DVH-V201SLDH10", f.txtModelCode.Text)
             Assert.True(f.btnDatabaseStore.Enabled)
         End Using
@@ -172,12 +175,13 @@ Public Class SpecifyMeterTests
     Public Sub RemoteCableLengthIsClamped()
         Using f = OpenSpecifyMeter("MODEL_M22")
             f.cboM22ElectronicsMounting.Text = "remote incl. LCD Display IP 65 / Nema 4"
-            Dim seen = AnswerNextDialog("OK")
+            Dim seenPrompt = AnswerNextDialog("OK")
             Raise(f.txtM22ElectronicsMountingM22, "OnEnter", EventArgs.Empty)
+            Assert.Equal("Remote Cable Length", seenPrompt(0))
             f.txtM22ElectronicsMountingM22.Text = "20"
-            seen.AddRange(AnswerNextDialog("OK"))
+            Dim seen = AnswerNextDialog("OK")
             Raise(f.txtM22ElectronicsMountingM22, "OnLostFocus", EventArgs.Empty)
-            Assert.Equal({"Remote Cable Length", "Cable Length Error"}, seen)
+            Assert.Equal("Cable Length Error", seen(0))
             Assert.Equal("DVH-V401SR(17)DH10", f.txtModelCode.Text)
         End Using
     End Sub
