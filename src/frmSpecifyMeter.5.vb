@@ -252,8 +252,8 @@ Partial Public Class frmSpecifyMeter
         txtM23DisplayOption.Visible = False
         cboM23DisplayOption.Visible = False
 
-        ' Electronics mounting is shown but is read-only and skipped by Tab.
-        txtM23ElectronicsMounting.ReadOnly = True
+        ' Electronics mounting is skipped by Tab but stays writable: a remote cable length is typed
+        ' into it (a read-only box took no length).
         txtM23ElectronicsMounting.TabStop = False
         txtM22DisplayOption.Visible = False
 
@@ -286,8 +286,7 @@ Partial Public Class frmSpecifyMeter
         txtM22DisplayOption.Visible = False
         cboM22DisplayOption.Visible = False
 
-        ' As on M23, M22 electronics mounting is read-only and removed from the tab order.
-        txtM22ElectronicsMountingM22.ReadOnly = True
+        ' As on M23, M22 electronics mounting is removed from the tab order but takes the length.
         txtM22ElectronicsMountingM22.TabStop = False
 
     End Sub

@@ -554,6 +554,8 @@ Partial Public Class frmSpecifyMeter
         End Select
     End Sub
 
+    Private txtNotesBoxLeftForToolBar As TextBox
+
     Private Sub mnuCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCut.Click
         EditNotes("Cut")
     End Sub
@@ -564,6 +566,19 @@ Partial Public Class frmSpecifyMeter
 
     Private Sub mnuPaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
         EditNotes("Paste")
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono a click on the toolbar takes the focus, so the notes box that loses it to the
+    ''' toolbar (which disables cut, copy and paste before the click arrives) gets it back.
+    ''' </summary>
+    Private Sub NotesBox_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSerialNumber.LostFocus, txtSpecialNotes.LostFocus
+        If ActiveControl Is ToolBar1 Then txtNotesBoxLeftForToolBar = CType(sender, TextBox)
+    End Sub
+
+    Private Sub ToolBar1_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolBar1.GotFocus
+        If txtNotesBoxLeftForToolBar IsNot Nothing Then txtNotesBoxLeftForToolBar.Focus()
+        txtNotesBoxLeftForToolBar = Nothing
     End Sub
 
     ''' <summary>

@@ -200,6 +200,9 @@ Public Class SpecifyMeterTests
             f.txtSpecialNotes.Focus()
             Application.DoEvents()
             Assert.Equal("SN 42", Meter(1).SerialNumber)
+            f.ToolBar1.Focus()
+            Application.DoEvents()
+            Assert.True(f.txtSpecialNotes.Focused And f.tbPaste.Enabled)
             Raise(f.ToolBar1, "OnButtonClick", New ToolBarButtonClickEventArgs(f.tbPaste))
             Assert.Equal("SN 42", f.txtSpecialNotes.Text)
             f.txtSpecialNotes.SelectAll()
@@ -207,6 +210,17 @@ Public Class SpecifyMeterTests
             Assert.Equal("", f.txtSpecialNotes.Text)
             Raise(f.cbDoNotPrintMeter, "OnClick", EventArgs.Empty)
             Assert.True(Meter(1).PrintInfo)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WarningsTabShowsTheMeterChecks()
+        Using f = OpenSpecifyMeter("MODEL_M22")
+            cApplication.cProcessCondMax.TemperatureValue = 600
+            f.cboM22ProcessTemperature.SelectedIndex = 1
+            Assert.Equal("", f.txtSpecifiedMeterWarnings.Text)
+            f.cboM22ProcessTemperature.SelectedIndex = 0
+            Assert.Contains("600.0 F is above the process temperature", f.txtSpecifiedMeterWarnings.Text)
         End Using
     End Sub
 
