@@ -34,13 +34,9 @@ Module modMain
             stmpName = Environment.CommandLine.ToString
             len_Renamed = Len(stmpName)
             i = InStr(stmpName, ".exe", CompareMethod.Text)
-            ' Skips the four characters of ".exe" and the three characters after them.
-            stmpName = Mid(stmpName, i + 7, len_Renamed)
-            i = InStr(stmpName, ".vta", CompareMethod.Text)
-            ' Keeps characters 2 through i+3, ending at the final "a" of ".vta"; with ".vta" at
-            ' 12, characters 2 to 15 remain.
-            stmpName = Mid(stmpName, 2, i + 2)
-            stmpName = Trim(stmpName)
+            ' Keeps all that follows ".exe", less the spaces and quotes around the file name.
+            stmpName = Mid(stmpName, i + 4, len_Renamed)
+            stmpName = stmpName.Trim(""""c, " "c)
             LoadApplicationData(stmpName.ToString)
             myform.UpdateFormWithApp()
             myform.UpdateCalculatedData()
