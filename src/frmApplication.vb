@@ -23,7 +23,7 @@ Public Class frmApplication
 
     Public Sub New()
         Dim sConditions() As String = {"minimum", "nominal", "maximum"}
-        Dim sUnitTables()() As String = {New String() {"volume", "mass", "standard"}, New String() {"pressure"}, New String() {"temperature"}, New String() {"density"}, New String() {"viscosity"}}
+        Dim sUnitTables()() As String = {New String() {"volume", "mass"}, New String() {"pressure"}, New String() {"temperature"}, New String() {"density"}, New String() {"viscosity"}}
         Dim iLeft() As Integer = {95, 320, 465, 610, 755}
         Dim iCondition, iQuantity As Integer
 
@@ -284,6 +284,7 @@ Public Class frmApplication
     Private Sub SpecifyMeter()
         Dim fmSpecifyMeter As frmSpecifyMeter
         Dim cSizedMeter As clsSizedMeters
+        Dim cMeter As clsSpecifiedMeter
         If g_SelectedMeter < 1 Or g_SelectedMeter > colSizedMeters.Count Then
             MsgBox("Please size the application and choose a meter in the list.", MsgBoxStyle.Information, "Specify Meter")
             Exit Sub
@@ -296,10 +297,16 @@ Public Class frmApplication
             .UpdateM22ComboBoxes()
             .UpdateM23ComboBoxes()
             ' A meter read from a file keeps only its selected accessories.
-            For Each cMeter As clsSpecifiedMeter In colSpecifiedMeters
+            For Each cMeter In colSpecifiedMeters
                 .RemoveAvailableAccessories(cMeter)
             Next
-            .SetupSpecifiedMeter(New clsSpecifiedMeter)
+            ' The new meter takes the sized meter's type and bore first, since SetupSpecifiedMeter
+            ' sizes it.
+            cMeter = New clsSpecifiedMeter
+            cMeter.ParentNumber = If(cSizedMeter.MeterType = "MODEL_M22", InlineModel, InsertionModel)
+            cMeter.InsideDiameter = If(cSizedMeter.cMeterM22, cSizedMeter.cMeterM23).MeterInsideDiameter
+            cMeter.InsidiameterUnit = If(cSizedMeter.cMeterM22, cSizedMeter.cMeterM23).MeterInsideDiameterUnit
+            .SetupSpecifiedMeter(cMeter)
             .CopySelectedMeterData(cSizedMeter)
             If cSizedMeter.MeterType = "MODEL_M22" Then
                 .UpdateM22TextBoxes()
