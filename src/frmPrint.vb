@@ -1,12 +1,155 @@
+Imports System.Drawing.Printing
+
+''' <summary>
+''' Prints the sizing: on each page the header (cDefaults.PrintHeader), then the customer, the
+''' application with its conditions and each specified meter that is not marked do-not-print.
+''' </summary>
 Public Class frmPrint
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents docApplication As New System.Drawing.Printing.PrintDocument
     Friend WithEvents PrintDialog1 As New System.Windows.Forms.PrintDialog
     Friend WithEvents PrintPreviewDialog1 As New System.Windows.Forms.PrintPreviewDialog
+    ''' <summary>
+    ''' The lines below the header, in print order; PrintPage goes on from iNextLine on page iPage.
+    ''' </summary>
+    Friend colPrintLines As New List(Of String)
+    Private iNextLine As Integer
+    Private iPage As Integer
+    Private fntPrint As New Font("Arial", 10)
+    Private fntHeader As New Font("Arial", 12, FontStyle.Bold)
 
-    Public Sub PrintCustomerData(ByRef colMeters As Collection)
+    Public Sub New()
+        docApplication.DocumentName = "Sizing"
+        PrintDialog1.Document = docApplication
+        PrintPreviewDialog1.Document = docApplication
+        PrintPreviewDialog1.WindowState = FormWindowState.Maximized
     End Sub
+
+    ''' <summary>
+    ''' Prepares docApplication with the lines for the customer, the application and the meters of
+    ''' colMeters.
+    ''' </summary>
+    Public Sub PrintCustomerData(ByRef colMeters As Collection)
+        colPrintLines.Clear()
+        colPrintLines.Add("Customer: " & cCustomer.CompanyName & "   Contact: " & cCustomer.Contact)
+        colPrintLines.Add("Application: " & cApplication.ApplicationName & "   Fluid: " & cApplication.ApplicationFluid & " (" & cApplication.ApplicationFluidType & ")")
+        With cApplication.cPipeData
+            colPrintLines.Add("Pipe: " & .ApplicationPipeType & " " & .ApplicationPipeOD & "   Inside diameter: " & .PipeInsideDiameter & " " & .ApplicationPipeUnits)
+        End With
+        AddCondition("Minimum", cApplication.cProcessCondMin)
+        AddCondition("Nominal", cApplication.cProcessCondNom)
+        AddCondition("Maximum", cApplication.cProcessCondMax)
+        For Each cMeter As clsSpecifiedMeter In colMeters
+            ' PrintInfo holds the "do not print" box of the Specify Meter screen.
+            If Not cMeter.PrintInfo Then AddMeter(cMeter)
+        Next
+    End Sub
+
     Public Sub PrintPreviewCustomerData(ByRef colMeters As Collection)
+        PrintCustomerData(colMeters)
+    End Sub
+
+    Private Sub AddCondition(ByVal sName As String, ByVal cCondition As clsProcessCondition)
+        With cCondition
+            colPrintLines.Add(sName & ": flow " & .FlowRateValue & " " & .FlowRateUnit & "/" & .FlowRateTime & ", pressure " & .PressureValue & " " & .PressureUnit & _
+                ", temperature " & .TemperatureValue & " " & .TemperatureUnit & ", density " & .DensityValue & " " & .DensityUnit & ", viscosity " & .ViscosityValue & " " & .ViscosityUnit)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Adds the lines of one meter: model code, size, its sizing (sized again as the Specify Meter
+    ''' screen's ResizeMeter does, so in the current display units), warnings, serial number and notes.
+    ''' </summary>
+    Private Sub AddMeter(ByVal cMeter As clsSpecifiedMeter)
+        Dim cSized As New clsSizedMeters(If(cMeter.ParentNumber = "DVH", "MODEL_M22", "MODEL_M23"))
+        Dim cModel As clsModelM22 = If(cSized.cMeterM22, cSized.cMeterM23)
+        Dim sFlowFormat As String = cDefaults.VolumeDisplayDigitsFormat
+
+        If cApplication.cProcessCondMin.FlowRateType = FlowRateTypes.MASSFLOW Then sFlowFormat = cDefaults.MassDisplayDigitsFormat
+        cModel.MeterSizeName = cMeter.MeterSizeName
+        cModel.MeterInsideDiameter = cMeter.InsideDiameter
+        cModel.MeterInsideDiameterUnit = cMeter.InsidiameterUnit
+        MinimumFlow(cSized)
+        MaximumFlow(cSized)
+        DeltaPressure(cSized)
+        ReynoldsMin(cSized)
+        ReynoldsMax(cSized)
+        VelocityMin(cSized, cApplication.cProcessCondMin)
+        VelocityNom(cSized, cApplication.cProcessCondNom)
+        VelocityMax(cSized, cApplication.cProcessCondMax)
+        ApplicationGoodness(cSized)
+
+        colPrintLines.Add("")
+        colPrintLines.Add("Tag: " & cMeter.TagNumber & "   Model code: " & ModelCode(cMeter))
+        With cSized
+            colPrintLines.Add("Size: " & cMeter.MeterSizeName & "   Usable meter: " & .ApplicationWarning)
+            colPrintLines.Add("Meter minimum flow: " & Format(.MeterMinimumFlow, sFlowFormat) & " " & .MeterMinimumFlowUnit & "   " & .MinFlowWarning)
+            colPrintLines.Add("Meter maximum flow: " & Format(.MeterMaximumFlow, sFlowFormat) & " " & .MeterMaximumFlowUnit & "   " & .MaxFlowWarning)
+            colPrintLines.Add("Pressure drop: " & Format(.PressureDrop, cDefaults.PressureDisplayDigitsFormat) & " " & .PressureDropUnits & "   " & .PressureDropWarning)
+            colPrintLines.Add("Reynolds: minimum " & Format(.MinimumReynolds, cDefaults.UnitlessDisplayDigitsFormat) & "   " & .MinReyWarning & _
+                "   maximum " & Format(.MaximumReynolds, cDefaults.UnitlessDisplayDigitsFormat) & "   " & .MaxReyWarning)
+            colPrintLines.Add("Velocity: minimum " & Format(.MinimumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MinimumVelocityUnit & "   " & .MinVelocityWarning)
+            colPrintLines.Add("Velocity: nominal " & Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .NominalVelocityUnit & "   " & .NomVelocityWarning)
+            colPrintLines.Add("Velocity: maximum " & Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MaximumVelocityUnit & "   " & .MaxVelocityWarning)
+        End With
+        colPrintLines.Add("Warnings: " & cMeter.SpecifiedMeterWarnings)
+        colPrintLines.Add("Serial number: " & cMeter.SerialNumber)
+        colPrintLines.Add("Notes: " & cMeter.SpecialNotes)
+    End Sub
+
+    ''' <summary>
+    ''' The model code from the stored fields, in the order of frmSpecifyMeter.UpdateModelCode.
+    ''' </summary>
+    Private Function ModelCode(ByVal cMeter As clsSpecifiedMeter) As String
+        With cMeter
+            If .ParentNumber = "DVH" Then
+                Return .ParentNumber & "-" & .ProcessFluid & .ProbeLength_MeterSize & .ProcessConnection_Flange & _
+                    If(Trim(.ConnectionMaterial) = "st.st. 1.4404 / 316 L", "S", "X") & _
+                    .ElectronicsMounting & .InputPower & .OutputSignal & .ProcessTemperature & .PressureTransducer
+            End If
+            ' A two-character process connection code is printed without its first character.
+            Return .ParentNumber & "-" & .ProcessFluid & .ProbeLength_MeterSize & .ElectronicsMounting & .InputPower & .OutputSignal & _
+                .ProcessTemperature & .PressureTransducer & If(.ProcessConnection_Flange.Length = 2, .ProcessConnection_Flange.Substring(1), .ProcessConnection_Flange)
+        End With
+    End Function
+
+    Private Sub docApplication_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs) Handles docApplication.BeginPrint
+        iNextLine = 0
+        iPage = 0
+    End Sub
+
+    ''' <summary>
+    ''' Draws the header and as many lines as fit on the page. With a page range chosen in the print
+    ''' dialog, the pages before it are laid out without drawing and printing stops after its last.
+    ''' </summary>
+    Private Sub docApplication_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles docApplication.PrintPage
+        Dim bSkipPage As Boolean
+        Dim sngTop, sngHeight As Single
+        Dim iFirstLine As Integer
+        Dim rctMargins As Rectangle = e.MarginBounds
+
+        With docApplication.PrinterSettings
+            Do
+                iPage += 1
+                bSkipPage = .PrintRange = PrintRange.SomePages And iPage < .FromPage
+                sngTop = rctMargins.Top
+                If cDefaults.PrintHeader <> "" Then
+                    sngHeight = e.Graphics.MeasureString(cDefaults.PrintHeader, fntHeader, rctMargins.Width).Height
+                    If Not bSkipPage Then e.Graphics.DrawString(cDefaults.PrintHeader, fntHeader, Brushes.Black, New RectangleF(rctMargins.Left, sngTop, rctMargins.Width, sngHeight))
+                    sngTop += sngHeight + fntPrint.GetHeight(e.Graphics)
+                End If
+                iFirstLine = iNextLine
+                Do While iNextLine < colPrintLines.Count
+                    sngHeight = Math.Max(fntPrint.GetHeight(e.Graphics), e.Graphics.MeasureString(colPrintLines(iNextLine), fntPrint, rctMargins.Width).Height)
+                    ' A line taller than the page goes on a page of its own, cut at the bottom.
+                    If sngTop + sngHeight > rctMargins.Bottom And iNextLine > iFirstLine Then Exit Do
+                    If Not bSkipPage Then e.Graphics.DrawString(colPrintLines(iNextLine), fntPrint, Brushes.Black, New RectangleF(rctMargins.Left, sngTop, rctMargins.Width, sngHeight))
+                    sngTop += sngHeight
+                    iNextLine += 1
+                Loop
+            Loop While bSkipPage And iNextLine < colPrintLines.Count
+            e.HasMorePages = iNextLine < colPrintLines.Count And Not (.PrintRange = PrintRange.SomePages And iPage >= .ToPage)
+        End With
     End Sub
 End Class
