@@ -1,0 +1,133 @@
+Imports System.IO
+
+''' <summary>
+''' The dialogs of the Specify Meter screen: printing, customer records and display units.
+''' </summary>
+<Collection("Program")>
+Public Class DialogTests
+
+    ''' <summary>
+    ''' Starts the program's state with a water application in a 4" pipe and the applications
+    ''' database in a new temp file made from the shipped script.
+    ''' </summary>
+    Private Sub StartProgram()
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        InitializeGlobals()
+        Directory.CreateDirectory(sFolder)
+        File.Copy(Path.Combine(Application.StartupPath, "Data", "Applications.sql"), Path.Combine(sFolder, "Applications.sql"))
+        sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(sFolder, "Applications.db")
+        cApplication.cPipeData.ApplicationPipeOD = "4"""
+        cApplication.cPipeData.PipeInsideDiameter = 3.826
+        For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
+            cCondition.FlowRateValue = 100
+            cCondition.PressureValue = 50
+            cCondition.TemperatureValue = 70
+            cCondition.DensityValue = 62.3
+            cCondition.ViscosityValue = 1
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs aDialog on the next modal dialog of type T that opens, as a user filling it in.
+    ''' </summary>
+    Private Sub OnNextDialog(Of T As Form)(ByVal aDialog As Action(Of T))
+        Dim tmrWait As New Timer With {.Interval = 50}
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If TypeOf frm Is T AndAlso frm.Modal Then
+                                             tmrWait.Stop()
+                                             aDialog(DirectCast(frm, T))
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    Private Function NewMeter(ByVal sParent As String, ByVal sFluid As String, ByVal sSize As String, ByVal sConnection As String, ByVal bDoNotPrint As Boolean) As clsSpecifiedMeter
+        Dim cMeter As New clsSpecifiedMeter With {.ParentNumber = sParent, .ProcessFluid = sFluid, .ProbeLength_MeterSize = sSize, .ProcessConnection_Flange = sConnection,
+            .ElectronicsMounting = "L", .InputPower = "D", .OutputSignal = "H", .ProcessTemperature = "1", .PressureTransducer = "2", .PrintInfo = bDoNotPrint,
+            .MeterSizeName = "4""", .InsideDiameter = 3.826, .InsidiameterUnit = "in", .SerialNumber = "SN-" & sFluid}
+        Return cMeter
+    End Function
+
+    <Fact>
+    Public Sub PrintedPagesHoldTheModelCodesButNotADoNotPrintMeter()
+        StartProgram()
+        colSpecifiedMeters.Add(NewMeter("DVH", "V", "08", "1", False))
+        colSpecifiedMeters.Add(NewMeter("DVE", "T", "S", "PB", False))
+        colSpecifiedMeters.Add(NewMeter("DVH", "M", "08", "1", True))
+        cDefaults.PrintHeader = "Sizing for the pump house"
+        Using frmPrintSizing As New frmPrint
+            Dim ctlPreview As New System.Drawing.Printing.PreviewPrintController
+            frmPrintSizing.PrintCustomerData(colSpecifiedMeters)
+            frmPrintSizing.docApplication.PrintController = ctlPreview
+            frmPrintSizing.docApplication.Print()
+
+            Dim sPrinted As String = String.Join(vbLf, frmPrintSizing.colPrintLines)
+            Assert.Contains("DVH-V081SLDH12", sPrinted)
+            Assert.Contains("DVE-TSLDH12B", sPrinted)
+            Assert.Contains("SN-T", sPrinted)
+            Assert.DoesNotContain("DVH-M", sPrinted)
+            Assert.DoesNotContain("SN-M", sPrinted)
+            Assert.NotEmpty(ctlPreview.GetPreviewPageInfo())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANewCustomerGetsTheNextFreeIndexAndIsSaved()
+        StartProgram()
+        For Each sCompany As String In {"Acme Pumps", "Beta Mills"}
+            OnNextDialog(Of frmCustomer)(Sub(frm)
+                                             frm.txtCompanyName.Text = sCompany
+                                             frm.txtContact.Text = "Ann Smith"
+                                             frm.btnSave.PerformClick()
+                                         End Sub)
+            ShowCustomerInformation(0)
+        Next
+        Dim iFirst As Integer = CInt(cCustomer.CustomerIndex) - 1
+        Assert.Equal("Beta Mills", cCustomer.CompanyName)
+        Using frm As New frmCustomer(iFirst.ToString)
+            Assert.Equal("Acme Pumps", frm.txtCompanyName.Text)
+            Assert.Equal("Ann Smith", frm.txtContact.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyCompanyNameIsNotSaved()
+        StartProgram()
+        Using frm As New frmCustomer("0")
+            frm.nextCustomer()
+            Dim sIndex As String = frm.txtCustomerIndex.Text
+            frm.Show()
+            Dim colSeen As List(Of String) = AnswerNextDialog("OK")
+            frm.btnSave.PerformClick()
+            Assert.Equal({"Customer Information"}, colSeen)
+            Assert.Equal("", cCustomer.CustomerIndex)
+            frm.nextCustomer()
+            Assert.Equal(sIndex, frm.txtCustomerIndex.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AChangedUnitChangesTheNextSizingsUnits()
+        StartProgram()
+        Dim cSized As New clsSizedMeters("MODEL_M22")
+        OnNextDialog(Of frmChangeUnits)(Sub(frm)
+                                            frm.cboFlowUnit.SelectedItem = "m^3/hr"
+                                            frm.cboVelocityUnit.SelectedItem = "m/sec"
+                                            frm.cboPressureDropUnit.SelectedItem = "bar"
+                                            frm.btnOK.PerformClick()
+                                        End Sub)
+        Assert.Equal(DialogResult.OK, New frmChangeUnits().ShowDialog())
+
+        cSized.cMeterM22.MeterSizeName = "4"""
+        cSized.cMeterM22.MeterInsideDiameter = 3.826
+        MinimumFlow(cSized)
+        DeltaPressure(cSized)
+        VelocityNom(cSized, cApplication.cProcessCondNom)
+        Assert.Equal("m^3/hr", cSized.MeterMinimumFlowUnit)
+        Assert.Equal("bar", cSized.PressureDropUnits)
+        Assert.Equal("m/sec", cSized.NominalVelocityUnit)
+    End Sub
+End Class
