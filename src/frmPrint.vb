@@ -23,7 +23,7 @@ Public Class frmPrint
         docApplication.DocumentName = "Sizing"
         PrintDialog1.Document = docApplication
         PrintPreviewDialog1.Document = docApplication
-        PrintPreviewDialog1.WindowState = FormWindowState.Maximized
+        PrintPreviewDialog1.Size = New Size(800, 700)
     End Sub
 
     ''' <summary>
@@ -37,6 +37,7 @@ Public Class frmPrint
         With cApplication.cPipeData
             colPrintLines.Add("Pipe: " & .ApplicationPipeType & " " & .ApplicationPipeOD & "   Inside diameter: " & .PipeInsideDiameter & " " & .ApplicationPipeUnits)
         End With
+        colPrintLines.Add("Conditions: flow, pressure, temperature, density, viscosity")
         AddCondition("Minimum", cApplication.cProcessCondMin)
         AddCondition("Nominal", cApplication.cProcessCondNom)
         AddCondition("Maximum", cApplication.cProcessCondMax)
@@ -52,8 +53,8 @@ Public Class frmPrint
 
     Private Sub AddCondition(ByVal sName As String, ByVal cCondition As clsProcessCondition)
         With cCondition
-            colPrintLines.Add(sName & ": flow " & .FlowRateValue & " " & .FlowRateUnit & "/" & .FlowRateTime & ", pressure " & .PressureValue & " " & .PressureUnit & _
-                ", temperature " & .TemperatureValue & " " & .TemperatureUnit & ", density " & .DensityValue & " " & .DensityUnit & ", viscosity " & .ViscosityValue & " " & .ViscosityUnit)
+            colPrintLines.Add("   " & sName & ": " & .FlowRateValue & " " & .FlowRateUnit & "/" & .FlowRateTime & ", " & .PressureValue & " " & .PressureUnit & ", " & _
+                .TemperatureValue & " " & .TemperatureUnit & ", " & .DensityValue & " " & .DensityUnit & ", " & .ViscosityValue & " " & .ViscosityUnit)
         End With
     End Sub
 
@@ -87,11 +88,11 @@ Public Class frmPrint
             colPrintLines.Add("Meter minimum flow: " & Format(.MeterMinimumFlow, sFlowFormat) & " " & .MeterMinimumFlowUnit & "   " & .MinFlowWarning)
             colPrintLines.Add("Meter maximum flow: " & Format(.MeterMaximumFlow, sFlowFormat) & " " & .MeterMaximumFlowUnit & "   " & .MaxFlowWarning)
             colPrintLines.Add("Pressure drop: " & Format(.PressureDrop, cDefaults.PressureDisplayDigitsFormat) & " " & .PressureDropUnits & "   " & .PressureDropWarning)
-            colPrintLines.Add("Reynolds: minimum " & Format(.MinimumReynolds, cDefaults.UnitlessDisplayDigitsFormat) & "   " & .MinReyWarning & _
-                "   maximum " & Format(.MaximumReynolds, cDefaults.UnitlessDisplayDigitsFormat) & "   " & .MaxReyWarning)
-            colPrintLines.Add("Velocity: minimum " & Format(.MinimumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MinimumVelocityUnit & "   " & .MinVelocityWarning)
-            colPrintLines.Add("Velocity: nominal " & Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .NominalVelocityUnit & "   " & .NomVelocityWarning)
-            colPrintLines.Add("Velocity: maximum " & Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MaximumVelocityUnit & "   " & .MaxVelocityWarning)
+            colPrintLines.Add("Minimum Reynolds: " & Format(.MinimumReynolds, cDefaults.UnitlessDisplayDigitsFormat) & "   " & .MinReyWarning)
+            colPrintLines.Add("Maximum Reynolds: " & Format(.MaximumReynolds, cDefaults.UnitlessDisplayDigitsFormat) & "   " & .MaxReyWarning)
+            colPrintLines.Add("Minimum velocity: " & Format(.MinimumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MinimumVelocityUnit & "   " & .MinVelocityWarning)
+            colPrintLines.Add("Nominal velocity: " & Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .NominalVelocityUnit & "   " & .NomVelocityWarning)
+            colPrintLines.Add("Maximum velocity: " & Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MaximumVelocityUnit & "   " & .MaxVelocityWarning)
         End With
         colPrintLines.Add("Warnings: " & cMeter.SpecifiedMeterWarnings)
         colPrintLines.Add("Serial number: " & cMeter.SerialNumber)
@@ -127,29 +128,44 @@ Public Class frmPrint
         Dim bSkipPage As Boolean
         Dim sngTop, sngHeight As Single
         Dim iFirstLine As Integer
-        Dim rctMargins As Rectangle = e.MarginBounds
 
         With docApplication.PrinterSettings
             Do
                 iPage += 1
                 bSkipPage = .PrintRange = PrintRange.SomePages And iPage < .FromPage
-                sngTop = rctMargins.Top
+                sngTop = e.MarginBounds.Top
                 If cDefaults.PrintHeader <> "" Then
-                    sngHeight = e.Graphics.MeasureString(cDefaults.PrintHeader, fntHeader, rctMargins.Width).Height
-                    If Not bSkipPage Then e.Graphics.DrawString(cDefaults.PrintHeader, fntHeader, Brushes.Black, New RectangleF(rctMargins.Left, sngTop, rctMargins.Width, sngHeight))
-                    sngTop += sngHeight + fntPrint.GetHeight(e.Graphics)
+                    If Not bSkipPage Then DrawText(e, cDefaults.PrintHeader, fntHeader, sngTop)
+                    sngTop += TextHeight(e, cDefaults.PrintHeader, fntHeader) + fntPrint.GetHeight(e.Graphics)
                 End If
                 iFirstLine = iNextLine
                 Do While iNextLine < colPrintLines.Count
-                    sngHeight = Math.Max(fntPrint.GetHeight(e.Graphics), e.Graphics.MeasureString(colPrintLines(iNextLine), fntPrint, rctMargins.Width).Height)
+                    sngHeight = TextHeight(e, colPrintLines(iNextLine), fntPrint)
                     ' A line taller than the page goes on a page of its own, cut at the bottom.
-                    If sngTop + sngHeight > rctMargins.Bottom And iNextLine > iFirstLine Then Exit Do
-                    If Not bSkipPage Then e.Graphics.DrawString(colPrintLines(iNextLine), fntPrint, Brushes.Black, New RectangleF(rctMargins.Left, sngTop, rctMargins.Width, sngHeight))
+                    If sngTop + sngHeight > e.MarginBounds.Bottom And iNextLine > iFirstLine Then Exit Do
+                    If Not bSkipPage Then DrawText(e, colPrintLines(iNextLine), fntPrint, sngTop)
                     sngTop += sngHeight
                     iNextLine += 1
                 Loop
             Loop While bSkipPage And iNextLine < colPrintLines.Count
             e.HasMorePages = iNextLine < colPrintLines.Count And Not (.PrintRange = PrintRange.SomePages And iPage >= .ToPage)
         End With
+    End Sub
+
+    ''' <summary>
+    ''' The height of sText wrapped to the margins, in whole lines of fntText (on Mono's printer
+    ''' pages a measured height is less than the drawn one).
+    ''' </summary>
+    Private Function TextHeight(ByVal e As PrintPageEventArgs, ByVal sText As String, ByVal fntText As Font) As Single
+        Dim iCharacters, iLines As Integer
+        e.Graphics.MeasureString(sText, fntText, New SizeF(e.MarginBounds.Width, 100000), StringFormat.GenericDefault, iCharacters, iLines)
+        Return Math.Max(1, iLines) * fntText.GetHeight(e.Graphics)
+    End Function
+
+    ''' <summary>
+    ''' Draws sText wrapped to the margins, from sngTop down.
+    ''' </summary>
+    Private Sub DrawText(ByVal e As PrintPageEventArgs, ByVal sText As String, ByVal fntText As Font, ByVal sngTop As Single)
+        e.Graphics.DrawString(sText, fntText, Brushes.Black, New RectangleF(e.MarginBounds.Left, sngTop, e.MarginBounds.Width, e.MarginBounds.Bottom - sngTop))
     End Sub
 End Class
