@@ -77,8 +77,10 @@ Public Class frmApplication
         lvSizedMeters.FullRowSelect = True
         lvSizedMeters.MultiSelect = False
         lvSizedMeters.HideSelection = False
-        For Each sColumn As String In New String() {"Meter", "Size", "Minimum Flow", "Maximum Flow", "Pressure Drop", "Min Velocity", "Nom Velocity", "Max Velocity", "Usable Meter"}
-            lvSizedMeters.Columns.Add(sColumn, 95)
+        Dim sColumns() As String = {"Meter", "Size", "Minimum Flow", "Maximum Flow", "Pressure Drop", "Min Velocity", "Nom Velocity", "Max Velocity", "Usable Meter"}
+        Dim iWidths() As Integer = {50, 160, 100, 115, 85, 90, 90, 90, 80}
+        For iColumn As Integer = 0 To 8
+            lvSizedMeters.Columns.Add(sColumns(iColumn), iWidths(iColumn))
         Next
         Controls.AddRange(New Control() {btnSize, btnSpecifyMeter, btnDatabaseStore, lvSizedMeters})
 
