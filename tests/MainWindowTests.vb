@@ -83,6 +83,26 @@ Public Class MainWindowTests
         Assert.Equal("", cApplication.ApplicationName)
     End Sub
 
+    ''' <summary>
+    ''' Chooses row iRow of the sized list and clicks Specify Meter; aUser acts on the Specify Meter
+    ''' screen while it is shown.
+    ''' </summary>
+    Private Sub SpecifyMeter(ByVal fmApplication As frmApplication, ByVal iRow As Integer, ByVal aUser As Action(Of frmSpecifyMeter))
+        Dim tmrWait As New Timer With {.Interval = 50}
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If TypeOf frm Is frmSpecifyMeter AndAlso frm.Modal Then
+                                             tmrWait.Stop()
+                                             aUser(DirectCast(frm, frmSpecifyMeter))
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+        fmApplication.lvSizedMeters.Items(iRow).Selected = True
+        fmApplication.btnSpecifyMeter.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub SpecifyMeterAddsTheChosenMeterAfterThoseSpecified()
         Dim fmApplication As frmApplication = WaterApplicationWindow()
@@ -91,26 +111,46 @@ Public Class MainWindowTests
         colSpecifiedMeters.Add(New clsSpecifiedMeter With {.ParentNumber = "DVE", .MeterSizeName = "4"""})
         fmApplication.UpdateCalculatedData()
         fmApplication.Show()
-        fmApplication.lvSizedMeters.Items(4).Selected = True
-        Dim tmrWait As New Timer With {.Interval = 50}
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If TypeOf frm Is frmSpecifyMeter AndAlso frm.Modal Then
-                                             tmrWait.Stop()
-                                             sStatus = DirectCast(frm, frmSpecifyMeter).StatusBar1.Panels(0).Text
-                                             bPrevious = DirectCast(frm, frmSpecifyMeter).btnPrevious.Enabled
-                                             frm.Close()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
-        fmApplication.btnSpecifyMeter.PerformClick()
+        SpecifyMeter(fmApplication, 4, Sub(fmSpecify)
+                                           sStatus = fmSpecify.StatusBar1.Panels(0).Text
+                                           bPrevious = fmSpecify.btnPrevious.Enabled
+                                           fmSpecify.Close()
+                                       End Sub)
         Assert.Equal("2 of 2", sStatus)
         Assert.True(bPrevious)
         Dim cMeter As clsSpecifiedMeter = colSpecifiedMeters(2)
         Assert.Equal("DVH", cMeter.ParentNumber)
         Assert.Equal(CStr(dsgDataSetMeters.Tables("Inline").Rows(4)("name")), cMeter.MeterSizeName)
+    End Sub
+
+    <Fact>
+    Public Sub StoreThenLoadFromDatabaseShowsTheLoadedApplication()
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim fmApplication As frmApplication = WaterApplicationWindow()
+        Dim dtEnd As Date = Now.AddSeconds(5)
+        Directory.CreateDirectory(sFolder)
+        File.Copy(Path.Combine(Application.StartupPath, "Data", "Applications.sql"), Path.Combine(sFolder, "Applications.sql"))
+        sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(sFolder, "Applications.db")
+        fmApplication.Show()
+        ' Timer1 enables the store button for the typed-in changes.
+        While Not fmApplication.btnDatabaseStore.Enabled And Now < dtEnd
+            Application.DoEvents()
+        End While
+        AnswerNextDialog("No")
+        fmApplication.btnDatabaseStore.PerformClick()
+        Assert.False(bApplicationChangesMade)
+
+        fmApplication.txtApplicationName.Text = "Changed"
+        fmApplication.UpdateCalculatedData()
+        SpecifyMeter(fmApplication, 0, Sub(fmSpecify)
+                                           AnswerNextDialog("No")
+                                           AnswerNextDialog("Open")
+                                           fmSpecify.btnDatabaseLoad.PerformClick()
+                                       End Sub)
+        Assert.Equal("Cooling water", fmApplication.txtApplicationName.Text)
+        Assert.Equal(0, colSpecifiedMeters.Count)
+        Assert.Equal(dsgDataSetMeters.Tables("Inline").Rows.Count + 1, fmApplication.lvSizedMeters.Items.Count)
+        Assert.False(bApplicationChangesMade)
     End Sub
 
     <Fact>
