@@ -554,8 +554,6 @@ Partial Public Class frmSpecifyMeter
         End Select
     End Sub
 
-    Private txtNotesBoxLeftForToolBar As TextBox
-
     Private Sub mnuCut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCut.Click
         EditNotes("Cut")
     End Sub
@@ -572,6 +570,8 @@ Partial Public Class frmSpecifyMeter
     ''' Under Mono a click on the toolbar takes the focus, so the notes box that loses it to the
     ''' toolbar (which disables cut, copy and paste before the click arrives) gets it back.
     ''' </summary>
+    Private txtNotesBoxLeftForToolBar As TextBox
+
     Private Sub NotesBox_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSerialNumber.LostFocus, txtSpecialNotes.LostFocus
         If ActiveControl Is ToolBar1 Then txtNotesBoxLeftForToolBar = CType(sender, TextBox)
     End Sub
