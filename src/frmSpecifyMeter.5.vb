@@ -183,7 +183,7 @@ Partial Public Class frmSpecifyMeter
         Return bCollected
     End Function
 
-    Private Sub frmSpecifyMeter_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmSpecifyMeter_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         '*MODIFIED*08/17/2011
         StatusBar1.Panels(0).Text = iMeterIndex & " of " & colSpecifiedMeters.Count
         '*ADDED*08/17/2011
@@ -213,10 +213,11 @@ Partial Public Class frmSpecifyMeter
         gbModelM23.Text = "Dalvetos Model DVE"
         mnuSizingHelp.Text = "Dalvetos Sizing Help..."
         ' Both icon files must exist in the Icons folder beside the executable, or loading the
-        ' form throws.
-        iconFilePath = System.Windows.Forms.Application.StartupPath & "\Icons\SpecifyMeter.ico"
+        ' form throws. Path.Combine puts the platform's separator in (New Bitmap fails on a
+        ' backslash path under Mono).
+        iconFilePath = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Icons", "SpecifyMeter.ico")
         Icon = New System.Drawing.Icon(iconFilePath)
-        iconFilePath = System.Windows.Forms.Application.StartupPath & "\Icons\MeterSmall.ico"
+        iconFilePath = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Icons", "MeterSmall.ico")
         mpsIcon = New Bitmap(iconFilePath.ToString)
         ' RemoveAt(20) needs at least 21 images or it throws. Add appends, so the meter icon ends
         ' up at the last index, not at index 20.
@@ -251,8 +252,8 @@ Partial Public Class frmSpecifyMeter
         txtM23DisplayOption.Visible = False
         cboM23DisplayOption.Visible = False
 
-        ' Electronics mounting is shown but is read-only and skipped by Tab.
-        txtM23ElectronicsMounting.ReadOnly = True
+        ' Electronics mounting is skipped by Tab but stays writable: a remote cable length is typed
+        ' into it (a read-only box took no length).
         txtM23ElectronicsMounting.TabStop = False
         txtM22DisplayOption.Visible = False
 
@@ -285,8 +286,7 @@ Partial Public Class frmSpecifyMeter
         txtM22DisplayOption.Visible = False
         cboM22DisplayOption.Visible = False
 
-        ' As on M23, M22 electronics mounting is read-only and removed from the tab order.
-        txtM22ElectronicsMountingM22.ReadOnly = True
+        ' As on M23, M22 electronics mounting is removed from the tab order but takes the length.
         txtM22ElectronicsMountingM22.TabStop = False
 
     End Sub
@@ -331,11 +331,11 @@ Partial Public Class frmSpecifyMeter
         End Try
     End Sub
 
-    Private Sub btnCustomer_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnCustomer_Click(sender As System.Object, e As System.EventArgs) Handles btnCustomer.Click
         Call ShowCustomerInformation(1)
     End Sub
 
-    Private Sub btnDatabaseLoad_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDatabaseLoad_Click(sender As System.Object, e As System.EventArgs) Handles btnDatabaseLoad.Click
         Dim toOpen As MsgBoxResult
         If bApplicationChangesMade = True Then
             toOpen = MsgBox("The application has changes." & vbCr & "Save these changes to the database?", MsgBoxStyle.YesNo, "Save Changes")
@@ -397,7 +397,7 @@ Partial Public Class frmSpecifyMeter
 
     End Function
 
-    Private Sub btnDatabaseStore_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDatabaseStore_Click(sender As System.Object, e As System.EventArgs) Handles btnDatabaseStore.Click
         StoreToDatabase()
     End Sub
 
@@ -475,7 +475,7 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
 
-    Private Sub btnPrevious_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnPrevious_Click(sender As System.Object, e As System.EventArgs) Handles btnPrevious.Click
         Dim iRevCounter As Integer
         '   Previous specified meter record
         ' where IndexNumber = iMeterIndex
