@@ -37,8 +37,8 @@ Public Class frmChangeUnits
             cboVelocityUnit.Items.Add(rowUnit("abbrv"))
         Next
         ' A pressure drop is a difference: the units without -A or -G.
-        For Each rowUnit As DataRow In dsgDataSetUnits.Tables("pressure").Select("abbrv NOT LIKE '*-*'")
-            cboPressureDropUnit.Items.Add(rowUnit("abbrv"))
+        For Each rowUnit As DataRow In dsgDataSetUnits.Tables("pressure").Rows
+            If InStr(rowUnit("abbrv"), "-") = 0 Then cboPressureDropUnit.Items.Add(rowUnit("abbrv"))
         Next
         cboFlowUnit.SelectedItem = If(cDefaults.FlowDisplayUnit = "", ApplicationFlowUnitStr, cDefaults.FlowDisplayUnit)
         cboVelocityUnit.SelectedItem = cDefaults.VelocityDisplayUnit

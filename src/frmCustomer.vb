@@ -7,7 +7,7 @@ Imports System.Data.OleDb
 Public Class frmCustomer
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents txtCustomerIndex As New TextBox With {.ReadOnly = True, .Location = New Point(100, 12), .Width = 80}
+    Friend WithEvents txtCustomerIndex As New TextBox With {.ReadOnly = True, .TabStop = False, .Location = New Point(100, 12), .Width = 80}
     Friend WithEvents txtCompanyName As New TextBox With {.Location = New Point(100, 42), .Width = 270}
     Friend WithEvents txtContact As New TextBox With {.Location = New Point(100, 72), .Width = 270}
     Friend WithEvents btnSave As New Button With {.Text = "&Save", .Location = New Point(214, 108)}
