@@ -10,13 +10,7 @@ Public Class frmAbout
     Public Sub New()
         Dim asmName As Reflection.AssemblyName = GetType(frmAbout).Assembly.GetName()
 
-        Text = "About " & asmName.Name
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(284, 116)
+        SetupDialog(Me, "About " & asmName.Name, New Size(284, 116), {lblProgram, btnOK}, btnOK, btnOK)
         lblProgram.Text = asmName.Name & vbCrLf & "Version " & asmName.Version.ToString & vbCrLf & "Sizing of " & ProductLineStr & " vortex flow meters"
-        Controls.AddRange({lblProgram, btnOK})
-        AcceptButton = btnOK
-        CancelButton = btnOK
     End Sub
 End Class

@@ -14,16 +14,7 @@ Public Class frmChangeUnits
     Friend WithEvents btnCancel As New Button With {.Text = "Cancel", .Location = New Point(195, 108), .DialogResult = DialogResult.Cancel}
 
     Public Sub New()
-        Text = "Change Units"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(284, 144)
-        Controls.Add(New Label With {.Text = "Flow", .Location = New Point(12, 15), .AutoSize = True})
-        Controls.Add(New Label With {.Text = "Velocity", .Location = New Point(12, 45), .AutoSize = True})
-        Controls.Add(New Label With {.Text = "Pressure drop", .Location = New Point(12, 75), .AutoSize = True})
-        Controls.AddRange({cboFlowUnit, cboVelocityUnit, cboPressureDropUnit, btnOK, btnCancel})
-        AcceptButton = btnOK
-        CancelButton = btnCancel
+        SetupDialog(Me, "Change Units", New Size(284, 144), {cboFlowUnit, cboVelocityUnit, cboPressureDropUnit, btnOK, btnCancel}, btnOK, btnCancel, "Flow", "Velocity", "Pressure drop")
 
         cboFlowUnit.Items.Add(ApplicationFlowUnitStr)
         For Each sQuantity As String In {"volume", "mass"}

@@ -20,16 +20,7 @@ Public Class frmCustomer
     Public Sub New(ByVal sCustomerIndex As String)
         Dim oCompanyName As Object
 
-        Text = "Customer Information"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(384, 144)
-        Controls.Add(New Label With {.Text = "Customer No.", .Location = New Point(12, 15), .AutoSize = True})
-        Controls.Add(New Label With {.Text = "Company", .Location = New Point(12, 45), .AutoSize = True})
-        Controls.Add(New Label With {.Text = "Contact", .Location = New Point(12, 75), .AutoSize = True})
-        Controls.AddRange({txtCustomerIndex, txtCompanyName, txtContact, btnSave, btnClose})
-        AcceptButton = btnSave
-        CancelButton = btnClose
+        SetupDialog(Me, "Customer Information", New Size(384, 144), {txtCustomerIndex, txtCompanyName, txtContact, btnSave, btnClose}, btnSave, btnClose, "Customer No.", "Company", "Contact")
 
         txtCustomerIndex.Text = sCustomerIndex
         If Val(sCustomerIndex) = 0 Then Return
