@@ -227,6 +227,7 @@ Public Class frmApplication
             cMeters.cMeterM22.MeterInsideDiameter = CDbl(drSize("InsideDia"))
             cMeters.cMeterM22.MeterInsideDiameterUnit = "in"
             SizeMeter(cMeters)
+            colSizedMeters.Add(cMeters)
         Next
         ' The insertion meter takes the pipe's bore, named as the Specify Meter screen names it.
         cMeters = New clsSizedMeters("MODEL_M23")
@@ -243,6 +244,7 @@ Public Class frmApplication
             End Select
         End With
         SizeMeter(cMeters)
+        colSizedMeters.Add(cMeters)
 
         g_SelectedMeter = 0
         lvSizedMeters.Items.Clear()
@@ -254,19 +256,6 @@ Public Class frmApplication
                     Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .NominalVelocityUnit, Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MaximumVelocityUnit, .ApplicationWarning}))
             End With
         Next
-    End Sub
-
-    Private Sub SizeMeter(ByVal cMeters As clsSizedMeters)
-        MinimumFlow(cMeters)
-        MaximumFlow(cMeters)
-        DeltaPressure(cMeters)
-        ReynoldsMin(cMeters)
-        ReynoldsMax(cMeters)
-        VelocityMin(cMeters, cApplication.cProcessCondMin)
-        VelocityNom(cMeters, cApplication.cProcessCondNom)
-        VelocityMax(cMeters, cApplication.cProcessCondMax)
-        ApplicationGoodness(cMeters)
-        colSizedMeters.Add(cMeters)
     End Sub
 
     ''' <summary>

@@ -67,19 +67,12 @@ Public Class frmPrint
         Dim cModel As clsModelM22 = If(cSized.cMeterM22, cSized.cMeterM23)
         Dim sFlowFormat As String = cDefaults.VolumeDisplayDigitsFormat
 
-        If cApplication.cProcessCondMin.FlowRateType = FlowRateTypes.MASSFLOW Then sFlowFormat = cDefaults.MassDisplayDigitsFormat
+        ' A flow in a unit of the mass table takes the mass format.
+        If dsgDataSetUnits.Tables("mass").Select("abbrv = '" & cApplication.cProcessCondMin.FlowRateUnit & "'").Length > 0 Then sFlowFormat = cDefaults.MassDisplayDigitsFormat
         cModel.MeterSizeName = cMeter.MeterSizeName
         cModel.MeterInsideDiameter = cMeter.InsideDiameter
         cModel.MeterInsideDiameterUnit = cMeter.InsidiameterUnit
-        MinimumFlow(cSized)
-        MaximumFlow(cSized)
-        DeltaPressure(cSized)
-        ReynoldsMin(cSized)
-        ReynoldsMax(cSized)
-        VelocityMin(cSized, cApplication.cProcessCondMin)
-        VelocityNom(cSized, cApplication.cProcessCondNom)
-        VelocityMax(cSized, cApplication.cProcessCondMax)
-        ApplicationGoodness(cSized)
+        SizeMeter(cSized)
 
         colPrintLines.Add("")
         colPrintLines.Add("Tag: " & cMeter.TagNumber & "   Model code: " & ModelCode(cMeter))

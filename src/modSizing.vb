@@ -165,6 +165,22 @@ Module modSizing
     End Sub
 
     ''' <summary>
+    ''' Sizes one meter for cApplication: every figure and warning, in the order of
+    ''' frmSpecifyMeter.ResizeMeter.
+    ''' </summary>
+    Public Sub SizeMeter(ByRef cMeters As clsSizedMeters)
+        MinimumFlow(cMeters)
+        MaximumFlow(cMeters)
+        DeltaPressure(cMeters)
+        ReynoldsMin(cMeters)
+        ReynoldsMax(cMeters)
+        VelocityMin(cMeters, cApplication.cProcessCondMin)
+        VelocityNom(cMeters, cApplication.cProcessCondNom)
+        VelocityMax(cMeters, cApplication.cProcessCondMax)
+        ApplicationGoodness(cMeters)
+    End Sub
+
+    ''' <summary>
     ''' The pressure rating of a process connection code in sUnit (gauge): flanges of A105 steel at
     ''' ambient temperature (ANSI 150/300/600 285/740/1480 psi-G, PN in bar-G, JIS B2220 10K/16K/20K
     ''' 14/27/34 bar-G); 0 for a thread (NPT) or an unknown code, which are not tested.

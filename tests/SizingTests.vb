@@ -32,22 +32,14 @@ Public Class SizingTests
     End Sub
 
     ''' <summary>
-    ''' A meter of sModel with the given bore, sized as frmSpecifyMeter.ResizeMeter does it.
+    ''' A meter of sModel with the given bore, sized.
     ''' </summary>
     Private Shared Function Sized(ByVal sModel As String, ByVal dblBore As Double, ByVal sBoreUnit As String) As clsSizedMeters
         Dim cMeters As New clsSizedMeters(sModel)
         Dim cMeter As clsModelM22 = If(cMeters.cMeterM22, cMeters.cMeterM23)
         cMeter.MeterInsideDiameter = dblBore
         cMeter.MeterInsideDiameterUnit = sBoreUnit
-        MinimumFlow(cMeters)
-        MaximumFlow(cMeters)
-        DeltaPressure(cMeters)
-        ReynoldsMin(cMeters)
-        ReynoldsMax(cMeters)
-        VelocityMin(cMeters, cApplication.cProcessCondMin)
-        VelocityNom(cMeters, cApplication.cProcessCondNom)
-        VelocityMax(cMeters, cApplication.cProcessCondMax)
-        ApplicationGoodness(cMeters)
+        SizeMeter(cMeters)
         Return cMeters
     End Function
 
