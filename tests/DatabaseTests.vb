@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The databases: the shipped meters data through the project's given SQL, and storing and
 ''' loading applications in a temporary applications database.
@@ -24,14 +22,10 @@ Public Class DatabaseTests
     End Function
 
     ''' <summary>
-    ''' Points the program at a new applications database in a temporary folder (an Access style
-    ''' path with backslashes), made from the shipped script, and starts the globals afresh.
+    ''' A new temporary applications database and fresh globals; returns a connection to it.
     ''' </summary>
     Private Function UseTemporaryApplications() As Object
-        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(sFolder)
-        File.Copy(Path.Combine(Application.StartupPath, "Data", "Applications.sql"), Path.Combine(sFolder, "Applications.sql"))
-        sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFolder.Replace("/", "\") & "\Applications.db"
+        UseTemporaryApplicationsDatabase()
         InitializeGlobals()
         Return NewOleDb("OleDbConnection", sApplicationsConnectionString)
     End Function

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The dialogs of the Specify Meter screen: printing, customer records and display units.
 ''' </summary>
@@ -11,11 +9,8 @@ Public Class DialogTests
     ''' database in a new temp file made from the shipped script.
     ''' </summary>
     Private Sub StartProgram()
-        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         InitializeGlobals()
-        Directory.CreateDirectory(sFolder)
-        File.Copy(Path.Combine(Application.StartupPath, "Data", "Applications.sql"), Path.Combine(sFolder, "Applications.sql"))
-        sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(sFolder, "Applications.db")
+        UseTemporaryApplicationsDatabase()
         cApplication.cPipeData.ApplicationPipeOD = "4"""
         cApplication.cPipeData.PipeInsideDiameter = 3.826
         For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
@@ -25,23 +20,6 @@ Public Class DialogTests
             cCondition.DensityValue = 62.3
             cCondition.ViscosityValue = 1
         Next
-    End Sub
-
-    ''' <summary>
-    ''' Runs aDialog on the next modal dialog of type T that opens, as a user filling it in.
-    ''' </summary>
-    Private Sub OnNextDialog(Of T As Form)(ByVal aDialog As Action(Of T))
-        Dim tmrWait As New Timer With {.Interval = 50}
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If TypeOf frm Is T AndAlso frm.Modal Then
-                                             tmrWait.Stop()
-                                             aDialog(DirectCast(frm, T))
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
     End Sub
 
     Private Function NewMeter(ByVal sParent As String, ByVal sFluid As String, ByVal sSize As String, ByVal sConnection As String, ByVal bDoNotPrint As Boolean) As clsSpecifiedMeter

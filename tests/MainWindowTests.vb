@@ -88,17 +88,7 @@ Public Class MainWindowTests
     ''' screen while it is shown.
     ''' </summary>
     Private Sub SpecifyMeter(ByVal fmApplication As frmApplication, ByVal iRow As Integer, ByVal aUser As Action(Of frmSpecifyMeter))
-        Dim tmrWait As New Timer With {.Interval = 50}
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If TypeOf frm Is frmSpecifyMeter AndAlso frm.Modal Then
-                                             tmrWait.Stop()
-                                             aUser(DirectCast(frm, frmSpecifyMeter))
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
+        OnNextDialog(aUser)
         fmApplication.lvSizedMeters.Items(iRow).Selected = True
         fmApplication.btnSpecifyMeter.PerformClick()
     End Sub
@@ -125,12 +115,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub StoreThenLoadFromDatabaseShowsTheLoadedApplication()
-        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Dim fmApplication As frmApplication = WaterApplicationWindow()
         Dim dtEnd As Date = Now.AddSeconds(5)
-        Directory.CreateDirectory(sFolder)
-        File.Copy(Path.Combine(Application.StartupPath, "Data", "Applications.sql"), Path.Combine(sFolder, "Applications.sql"))
-        sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(sFolder, "Applications.db")
+        UseTemporaryApplicationsDatabase()
         fmApplication.Show()
         ' Timer1 enables the store button for the typed-in changes.
         While Not fmApplication.btnDatabaseStore.Enabled And Now < dtEnd

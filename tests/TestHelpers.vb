@@ -26,6 +26,34 @@ Module TestHelpers
         Return seen
     End Function
 
+    ''' <summary>
+    ''' Runs aUser on the next modal window of type T that opens, as a user acting on it.
+    ''' </summary>
+    Public Sub OnNextDialog(Of T As Form)(ByVal aUser As Action(Of T))
+        Dim tmrWait As New Timer With {.Interval = 50}
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If TypeOf frm Is T AndAlso frm.Modal Then
+                                             tmrWait.Stop()
+                                             aUser(DirectCast(frm, T))
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Points the program at a new applications database in a temporary folder (an Access style
+    ''' path with backslashes), made from the shipped script when it is first opened.
+    ''' </summary>
+    Public Sub UseTemporaryApplicationsDatabase()
+        Dim sFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(sFolder)
+        IO.File.Copy(IO.Path.Combine(Application.StartupPath, "Data", "Applications.sql"), IO.Path.Combine(sFolder, "Applications.sql"))
+        sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFolder.Replace("/", "\") & "\Applications.db"
+    End Sub
+
     Private Function FindButton(ByVal parent As Control, ByVal sText As String) As Button
         For Each c As Control In parent.Controls
             If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = sText Then Return DirectCast(c, Button)
