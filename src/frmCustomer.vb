@@ -55,14 +55,8 @@ Public Class frmCustomer
     ''' </summary>
     Private Function RunCustomerSql(ByVal sSql As String, ByVal ParamArray oValues() As Object) As Object
         Dim con As New OleDbConnection(sApplicationsConnectionString)
-        Dim cmd As New OleDbCommand(sSql, con)
-
-        For Each oValue As Object In oValues
-            cmd.Parameters.AddWithValue("?", oValue)
-        Next
-        con.Open()
         Try
-            Return cmd.ExecuteScalar()
+            Return NewCommand(con, sSql, oValues).ExecuteScalar()
         Finally
             con.Close()
         End Try

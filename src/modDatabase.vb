@@ -31,7 +31,7 @@ Module modDatabase
     ''' <summary>
     ''' A command of sSql on con with the values of its "?" placeholders, in order.
     ''' </summary>
-    Private Function NewCommand(ByVal con As OleDbConnection, ByVal sSql As String, ByVal oValues() As Object) As OleDbCommand
+    Friend Function NewCommand(ByVal con As OleDbConnection, ByVal sSql As String, ByVal oValues() As Object) As OleDbCommand
         NewCommand = New OleDbCommand(sSql, con)
         For Each oValue As Object In oValues
             NewCommand.Parameters.AddWithValue("?", oValue)

@@ -12,9 +12,6 @@ Namespace Global.System.Data.OleDb
         Public Property ConnectionString As String = ""
         Friend Sqlite As SqliteConnection
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal sConnectionString As String)
             ConnectionString = sConnectionString
         End Sub
@@ -64,9 +61,6 @@ Namespace Global.System.Data.OleDb
         Public Property Connection As OleDbConnection
         Public ReadOnly Property Parameters As New OleDbParameterCollection
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal sCommandText As String, Optional ByVal con As OleDbConnection = Nothing)
             CommandText = sCommandText
             Connection = con
@@ -95,16 +89,6 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbDataAdapter
         Public Property SelectCommand As OleDbCommand
-        Public Property InsertCommand As OleDbCommand
-        Public Property UpdateCommand As OleDbCommand
-        Public Property DeleteCommand As OleDbCommand
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal cmdSelect As OleDbCommand)
-            SelectCommand = cmdSelect
-        End Sub
 
         ''' <summary>
         ''' Fills table sTableName of ds; a connection that was closed is closed again.

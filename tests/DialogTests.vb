@@ -5,21 +5,11 @@
 Public Class DialogTests
 
     ''' <summary>
-    ''' Starts the program's state with a water application in a 4" pipe and the applications
-    ''' database in a new temp file made from the shipped script.
+    ''' Starts the program's state with the water application and a new applications database.
     ''' </summary>
     Private Sub StartProgram()
-        InitializeGlobals()
+        UseWaterApplication()
         UseTemporaryApplicationsDatabase()
-        cApplication.cPipeData.ApplicationPipeOD = "4"""
-        cApplication.cPipeData.PipeInsideDiameter = 3.826
-        For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
-            cCondition.FlowRateValue = 100
-            cCondition.PressureValue = 50
-            cCondition.TemperatureValue = 70
-            cCondition.DensityValue = 62.3
-            cCondition.ViscosityValue = 1
-        Next
     End Sub
 
     Private Function NewMeter(ByVal sParent As String, ByVal sFluid As String, ByVal sSize As String, ByVal sConnection As String, ByVal bDoNotPrint As Boolean) As clsSpecifiedMeter

@@ -11,17 +11,7 @@ Public Class SpecifyMeterTests
     ''' pipe with a maximum pressure of 120 psi-A.
     ''' </summary>
     Private Function OpenSpecifyMeter(ByVal sMeterType As String) As frmSpecifyMeter
-        InitializeGlobals()
-        cApplication.cPipeData.ApplicationPipeType = "ANSI Pipe"
-        cApplication.cPipeData.ApplicationPipeOD = "4"""
-        cApplication.cPipeData.PipeInsideDiameter = 4.026
-        For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
-            cCondition.FlowRateValue = 100
-            cCondition.PressureValue = 120
-            cCondition.TemperatureValue = 70
-            cCondition.DensityValue = 62.3
-            cCondition.ViscosityValue = 1
-        Next
+        UseWaterApplication()
         Dim cSized As New clsSizedMeters(sMeterType)
         ' The new meter needs its bore before SetupSpecifiedMeter, which sizes it.
         Dim cMeter As New clsSpecifiedMeter With {.InsideDiameter = 3.826, .InsidiameterUnit = "in"}

@@ -54,6 +54,23 @@ Module TestHelpers
         sApplicationsConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFolder.Replace("/", "\") & "\Applications.db"
     End Sub
 
+    ''' <summary>
+    ''' Starts the program's state with a water application in a 4" ANSI pipe (4.026 in bore):
+    ''' 100 gal/min at 120 psi-A, 70 F, 62.3 lb/ft^3 and 1 cP at every condition.
+    ''' </summary>
+    Public Sub UseWaterApplication()
+        InitializeGlobals()
+        cApplication.cPipeData.ApplicationPipeOD = "4"""
+        cApplication.cPipeData.PipeInsideDiameter = 4.026
+        For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
+            cCondition.FlowRateValue = 100
+            cCondition.PressureValue = 120
+            cCondition.TemperatureValue = 70
+            cCondition.DensityValue = 62.3
+            cCondition.ViscosityValue = 1
+        Next
+    End Sub
+
     Private Function FindButton(ByVal parent As Control, ByVal sText As String) As Button
         For Each c As Control In parent.Controls
             If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = sText Then Return DirectCast(c, Button)
