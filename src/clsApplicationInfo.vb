@@ -19,6 +19,13 @@ Public Class clsApplicationInfo
     Public Property ApplicationIndex As Integer
 
     ''' <summary>
+    ''' The minimum, nominal and maximum conditions, in that order (condition numbers 1, 2, 3).
+    ''' </summary>
+    Friend Function ProcessConditions() As clsProcessCondition()
+        Return {cProcessCondMin, cProcessCondNom, cProcessCondMax}
+    End Function
+
+    ''' <summary>
     ''' Reads the application in row iRow of the Application table, in the order frmDataBaseOpen
     ''' lists it, and the customer it is associated with.
     ''' </summary>

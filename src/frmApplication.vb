@@ -146,10 +146,6 @@ Public Class frmApplication
         cboBox.SelectedIndex = cboBox.FindStringExact(sItem)
     End Sub
 
-    Private Function ProcessConditions() As clsProcessCondition()
-        Return New clsProcessCondition() {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
-    End Function
-
     ''' <summary>
     ''' Shows cApplication in the controls.
     ''' </summary>
@@ -166,7 +162,7 @@ Public Class frmApplication
             SelectItem(cboPipeUnits, .ApplicationPipeUnits)
         End With
         For iCondition As Integer = 0 To 2
-            cCondition = ProcessConditions()(iCondition)
+            cCondition = cApplication.ProcessConditions()(iCondition)
             For iQuantity = 0 To 4
                 txtConditionValue(iCondition, iQuantity).Text = CStr(CallByName(cCondition, sQuantities(iQuantity) & "Value", CallType.Get))
                 SelectItem(cboConditionUnit(iCondition, iQuantity), CStr(CallByName(cCondition, sQuantities(iQuantity) & "Unit", CallType.Get)))
@@ -203,7 +199,7 @@ Public Class frmApplication
             .ApplicationPipeUnits = cboPipeUnits.Text
         End With
         For iCondition As Integer = 0 To 2
-            cCondition = ProcessConditions()(iCondition)
+            cCondition = cApplication.ProcessConditions()(iCondition)
             For iQuantity = 0 To 4
                 CallByName(cCondition, sQuantities(iQuantity) & "Value", CallType.Let, CDbl(txtConditionValue(iCondition, iQuantity).Text))
                 CallByName(cCondition, sQuantities(iQuantity) & "Unit", CallType.Let, cboConditionUnit(iCondition, iQuantity).Text)

@@ -60,17 +60,10 @@ Module modDatabase
     End Sub
 
     ''' <summary>
-    ''' The application's minimum, nominal and maximum conditions (condition numbers 1, 2, 3).
-    ''' </summary>
-    Private Function ProcessConditions() As clsProcessCondition()
-        Return {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
-    End Function
-
-    ''' <summary>
     ''' One value array per condition: its number, then the values fnValues gives for it.
     ''' </summary>
     Private Function ConditionRows(ByVal fnValues As Func(Of clsProcessCondition, Object())) As IEnumerable(Of Object())
-        Return From iCondition In {1, 2, 3} Select {CObj(iCondition)}.Concat(fnValues(ProcessConditions()(iCondition - 1))).ToArray()
+        Return From iCondition In {1, 2, 3} Select {CObj(iCondition)}.Concat(fnValues(cApplication.ProcessConditions()(iCondition - 1))).ToArray()
     End Function
 
     ''' <summary>
@@ -176,7 +169,7 @@ Module modDatabase
     ''' </summary>
     Private Sub SetupFluidProperties(ByVal con As OleDbConnection, ByVal da As OleDbDataAdapter, ByVal sTable As String, ByVal sFluid As String)
         For Each drRow As DataRow In ReadTable(con, da, "SELECT * FROM " & sTable & " WHERE FluidName = ?", sFluid).Rows
-            SetDensityViscosity(ProcessConditions()(CInt(drRow("Condition")) - 1), drRow)
+            SetDensityViscosity(cApplication.ProcessConditions()(CInt(drRow("Condition")) - 1), drRow)
         Next
     End Sub
 

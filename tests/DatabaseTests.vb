@@ -76,7 +76,7 @@ Public Class DatabaseTests
             .ApplicationPipeUnits = "mm"
         End With
         Dim iCondition As Integer
-        For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
+        For Each cCondition As clsProcessCondition In cApplication.ProcessConditions()
             iCondition += 1
             cCondition.FlowRateValue = 100 * iCondition
             cCondition.FlowRateUnit = "Nm^3"

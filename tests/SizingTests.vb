@@ -15,7 +15,7 @@ Public Class SizingTests
     Private Shared Sub SetApplication(ByVal sFluidType As String, ByVal sFlowUnit As String, ByVal dblFlows() As Double, ByVal dblDensity As Double, ByVal dblViscosity As Double)
         InitializeGlobals()
         cApplication.ApplicationFluidType = sFluidType
-        Dim cConditions() As clsProcessCondition = {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
+        Dim cConditions() As clsProcessCondition = cApplication.ProcessConditions()
         For i As Integer = 0 To 2
             With cConditions(i)
                 .FlowRateValue = dblFlows(i)

@@ -62,7 +62,7 @@ Module TestHelpers
         InitializeGlobals()
         cApplication.cPipeData.ApplicationPipeOD = "4"""
         cApplication.cPipeData.PipeInsideDiameter = 4.026
-        For Each cCondition As clsProcessCondition In {cApplication.cProcessCondMin, cApplication.cProcessCondNom, cApplication.cProcessCondMax}
+        For Each cCondition As clsProcessCondition In cApplication.ProcessConditions()
             cCondition.FlowRateValue = 100
             cCondition.PressureValue = 120
             cCondition.TemperatureValue = 70
