@@ -254,7 +254,7 @@ Partial Public Class frmSpecifyMeter
         dsSelectedAccessories = cCurrentlySpecifiedMeter.SelectedAccessories
         dsAvailableAccessories = cCurrentlySpecifiedMeter.AvailableAccessories
 
-        If dgSelectedAccessories.CurrentRowIndex >= 0 Then
+        If dgSelectedAccessories.CurrentRowIndex >= 0 And dsSelectedAccessories.Tables(0).Rows.Count > 0 Then
             ' Qty is stored as a string and converted here when read, and it is written back as a
             ' string.
             iSelectedQty = dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("qty")
@@ -284,7 +284,7 @@ Partial Public Class frmSpecifyMeter
         Dim iSelectedRow As Integer
         dsSelectedAccessories = cCurrentlySpecifiedMeter.SelectedAccessories
         dsAvailableAccessories = cCurrentlySpecifiedMeter.AvailableAccessories
-        If dgSelectedAccessories.CurrentRowIndex >= 0 Then
+        If dgSelectedAccessories.CurrentRowIndex >= 0 And dsSelectedAccessories.Tables(0).Rows.Count > 0 Then
             iSelectedQty = dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("qty")
             ' The quantity never drops below 1. Removing an accessory is left to the Remove
             ' buttons.

@@ -112,6 +112,10 @@ Public Class SpecifyMeterTests
         Using f = OpenSpecifyMeter("MODEL_M22")
             f.TabControl1.SelectedTab = f.tpAccessories
             Application.DoEvents()
+            ' With no selected accessory the quantity steps do nothing.
+            f.btnIncrement.PerformClick()
+            f.btnDecrement.PerformClick()
+            Assert.Equal(0, Meter(1).SelectedAccessories.Tables(0).Rows.Count)
             f.dgAvailableAccessories.CurrentRowIndex = 2
             Dim seen = AnswerNextDialog("OK")
             f.btnAdd.PerformClick()
@@ -132,6 +136,8 @@ Public Class SpecifyMeterTests
             f.btnRemoveItem.PerformClick()
             Assert.Equal("A2", Meter(1).SelectedAccessories.Tables(0).Rows(0)("OrderCode"))
             f.btnRemoveAll.PerformClick()
+            f.btnIncrement.PerformClick()
+            f.btnDecrement.PerformClick()
             Assert.Equal(0, Meter(1).SelectedAccessories.Tables(0).Rows.Count)
             Assert.Equal(4, Meter(1).AvailableAccessories.Tables(0).Rows.Count)
         End Using
