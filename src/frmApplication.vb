@@ -38,6 +38,8 @@ Public Class frmApplication
         AddToolBarButton("Units", "Units")
         AddToolBarButton("", "")
         AddToolBarButton("Store to Database", "DatabaseStore")
+        AddToolBarButton("", "")
+        AddToolBarButton("New Customer", "NewCustomer")
         Controls.Add(ToolBar1)
 
         AddLabel("Application:", 10, 40, 80)
@@ -317,14 +319,18 @@ Public Class frmApplication
 
     ''' <summary>
     ''' Stores the application to the database through the Specify Meter screen's own store, with
-    ''' its prompts for a name and a customer.
+    ''' its prompts for a name and a customer; the box then shows the name the store took.
     ''' </summary>
     Private Sub StoreToDatabase()
         Dim fmSpecifyMeter As frmSpecifyMeter
+        Dim bChangesLeft As Boolean
         If Not TakeFormIntoApp() Then Exit Sub
         fmSpecifyMeter = New frmSpecifyMeter(Me)
         fmSpecifyMeter.mnuStoreToDatabase.PerformClick()
         fmSpecifyMeter.Dispose()
+        bChangesLeft = bApplicationChangesMade
+        txtApplicationName.Text = cApplication.ApplicationName
+        bApplicationChangesMade = bChangesLeft
     End Sub
 
     Private Sub Input_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -357,6 +363,8 @@ Public Class frmApplication
                 UpdateUserUnits()
             Case "DatabaseStore"
                 StoreToDatabase()
+            Case "NewCustomer"
+                ShowCustomerInformation(0)
         End Select
     End Sub
 

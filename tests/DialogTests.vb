@@ -45,14 +45,18 @@ Public Class DialogTests
     <Fact>
     Public Sub ANewCustomerGetsTheNextFreeIndexAndIsSaved()
         StartProgram()
+        Dim fmApplication As New frmApplication
         For Each sCompany As String In {"Acme Pumps", "Beta Mills"}
             OnNextDialog(Of frmCustomer)(Sub(frm)
                                              frm.txtCompanyName.Text = sCompany
                                              frm.txtContact.Text = "Ann Smith"
                                              frm.btnSave.PerformClick()
                                          End Sub)
-            ShowCustomerInformation(0)
+            ' The main window's New Customer button.
+            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fmApplication.ToolBar1,
+                New Object() {New ToolBarButtonClickEventArgs(fmApplication.ToolBar1.Buttons(8))})
         Next
+        fmApplication.Dispose()
         Dim iFirst As Integer = CInt(cCustomer.CustomerIndex) - 1
         Assert.Equal("Beta Mills", cCustomer.CompanyName)
         Using frm As New frmCustomer(iFirst.ToString)

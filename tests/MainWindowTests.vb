@@ -123,8 +123,15 @@ Public Class MainWindowTests
         While Not fmApplication.btnDatabaseStore.Enabled And Now < dtEnd
             Application.DoEvents()
         End While
+        ' With the name box empty the store asks for the name, and the box then shows it.
+        fmApplication.txtApplicationName.Text = ""
+        OnNextDialog(Of Form)(Sub(frm)
+                                  frm.Controls.OfType(Of TextBox).First.Text = "Cooling water"
+                                  frm.AcceptButton.PerformClick()
+                              End Sub)
         AnswerNextDialog("No")
         fmApplication.btnDatabaseStore.PerformClick()
+        Assert.Equal("Cooling water", fmApplication.txtApplicationName.Text)
         Assert.False(bApplicationChangesMade)
 
         fmApplication.txtApplicationName.Text = "Changed"
