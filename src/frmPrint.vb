@@ -16,6 +16,7 @@ Public Class frmPrint
     Friend colPrintLines As New List(Of String)
     Private iNextLine As Integer
     Private iPage As Integer
+    Private rctMargins As RectangleF
     Private fntPrint As New Font("Arial", 10)
     Private fntHeader As New Font("Arial", 12, FontStyle.Bold)
 
@@ -121,12 +122,21 @@ Public Class frmPrint
         Dim bSkipPage As Boolean
         Dim sngTop, sngHeight As Single
         Dim iFirstLine As Integer
+        Dim sngScale As Single = 1
+
+        ' The lines are laid out in points on the printer and in hundredths of an inch (those of MarginBounds)
+        ' in the preview: Mono places text in the page's own unit whatever PageUnit says; .NET honours either.
+        If Not docApplication.PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            sngScale = 0.72F
+        End If
+        rctMargins = New RectangleF(e.MarginBounds.X * sngScale, e.MarginBounds.Y * sngScale, e.MarginBounds.Width * sngScale, e.MarginBounds.Height * sngScale)
 
         With docApplication.PrinterSettings
             Do
                 iPage += 1
                 bSkipPage = .PrintRange = PrintRange.SomePages And iPage < .FromPage
-                sngTop = e.MarginBounds.Top
+                sngTop = rctMargins.Top
                 If cDefaults.PrintHeader <> "" Then
                     If Not bSkipPage Then DrawText(e, cDefaults.PrintHeader, fntHeader, sngTop)
                     sngTop += TextHeight(e, cDefaults.PrintHeader, fntHeader) + fntPrint.GetHeight(e.Graphics)
@@ -135,7 +145,7 @@ Public Class frmPrint
                 Do While iNextLine < colPrintLines.Count
                     sngHeight = TextHeight(e, colPrintLines(iNextLine), fntPrint)
                     ' A line taller than the page goes on a page of its own, cut at the bottom.
-                    If sngTop + sngHeight > e.MarginBounds.Bottom And iNextLine > iFirstLine Then Exit Do
+                    If sngTop + sngHeight > rctMargins.Bottom And iNextLine > iFirstLine Then Exit Do
                     If Not bSkipPage Then DrawText(e, colPrintLines(iNextLine), fntPrint, sngTop)
                     sngTop += sngHeight
                     iNextLine += 1
@@ -146,19 +156,19 @@ Public Class frmPrint
     End Sub
 
     ''' <summary>
-    ''' The height of sText wrapped to the margins, in whole lines of fntText (on Mono's printer
-    ''' pages a measured height is less than the drawn one).
+    ''' The height of sText wrapped to the margins, in whole lines of fntText or as measured if more
+    ''' (on Mono's printer pages the lines are drawn farther apart than the font's line height).
     ''' </summary>
     Private Function TextHeight(ByVal e As PrintPageEventArgs, ByVal sText As String, ByVal fntText As Font) As Single
         Dim iCharacters, iLines As Integer
-        e.Graphics.MeasureString(sText, fntText, New SizeF(e.MarginBounds.Width, 100000), StringFormat.GenericDefault, iCharacters, iLines)
-        Return Math.Max(1, iLines) * fntText.GetHeight(e.Graphics)
+        Dim sngMeasured As Single = e.Graphics.MeasureString(sText, fntText, New SizeF(rctMargins.Width, 100000), StringFormat.GenericDefault, iCharacters, iLines).Height
+        Return Math.Max(Math.Max(1, iLines) * fntText.GetHeight(e.Graphics), sngMeasured)
     End Function
 
     ''' <summary>
     ''' Draws sText wrapped to the margins, from sngTop down.
     ''' </summary>
     Private Sub DrawText(ByVal e As PrintPageEventArgs, ByVal sText As String, ByVal fntText As Font, ByVal sngTop As Single)
-        e.Graphics.DrawString(sText, fntText, Brushes.Black, New RectangleF(e.MarginBounds.Left, sngTop, e.MarginBounds.Width, e.MarginBounds.Bottom - sngTop))
+        e.Graphics.DrawString(sText, fntText, Brushes.Black, New RectangleF(rctMargins.Left, sngTop, rctMargins.Width, rctMargins.Bottom - sngTop))
     End Sub
 End Class

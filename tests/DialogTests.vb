@@ -42,6 +42,43 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A printer whose pages are in points, as Mono's printer pages are: each page is a bitmap of 72
+    ''' dots an inch, larger than the page, so that what is drawn past the page can be seen.
+    ''' </summary>
+    Private Class PointPagesController
+        Inherits System.Drawing.Printing.PrintController
+        Public colPages As New List(Of System.Drawing.Bitmap)
+        Public Overrides Function OnStartPage(ByVal document As System.Drawing.Printing.PrintDocument, ByVal e As System.Drawing.Printing.PrintPageEventArgs) As System.Drawing.Graphics
+            colPages.Add(New System.Drawing.Bitmap(e.PageBounds.Width, e.PageBounds.Height))
+            colPages.Last.SetResolution(72, 72)
+            Return System.Drawing.Graphics.FromImage(colPages.Last)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub PagesOfAPrinterInPointsHaveNothingDrawnPastThePage()
+        StartProgram()
+        For Each sFluid As String In {"V", "T", "M"}
+            colSpecifiedMeters.Add(NewMeter("DVH", sFluid, "08", "1", False))
+        Next
+        Using frmPrintSizing As New frmPrint
+            Dim ctlPrinter As New PointPagesController
+            Dim iOutside As Integer
+            frmPrintSizing.PrintCustomerData(colSpecifiedMeters)
+            frmPrintSizing.docApplication.PrintController = ctlPrinter
+            frmPrintSizing.docApplication.Print()
+            For Each bmpPage As System.Drawing.Bitmap In ctlPrinter.colPages
+                For y As Integer = 0 To bmpPage.Height - 1
+                    For x As Integer = 0 To bmpPage.Width - 1
+                        If (x > bmpPage.Width * 0.72 Or y > bmpPage.Height * 0.72) AndAlso bmpPage.GetPixel(x, y).A > 0 Then iOutside += 1
+                    Next
+                Next
+            Next
+            Assert.Equal(0, iOutside)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ANewCustomerGetsTheNextFreeIndexAndIsSaved()
         StartProgram()
