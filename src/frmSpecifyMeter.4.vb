@@ -386,15 +386,7 @@ Partial Public Class frmSpecifyMeter
     ''' its unit are copied to the specified meter.
     ''' </summary>
     Private Sub ResizeMeter(ByRef cMeters As clsSizedMeters)
-        MinimumFlow(cMeters)
-        MaximumFlow(cMeters)
-        DeltaPressure(cMeters)
-        ReynoldsMin(cMeters)
-        ReynoldsMax(cMeters)
-        VelocityMin(cMeters, cApplication.cProcessCondMin)
-        VelocityNom(cMeters, cApplication.cProcessCondNom)
-        VelocityMax(cMeters, cApplication.cProcessCondMax)
-        ApplicationGoodness(cMeters)
+        SizeMeter(cMeters)
         FillSelectedMeterDataGrid(dgvSelectedMeter, cMeters)
         ' Any meter type other than MODEL_M22 takes its inside diameter from cMeterM23.
         If cMeters.MeterType = "MODEL_M22" Then

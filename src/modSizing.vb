@@ -57,7 +57,7 @@ Module modSizing
         Else
             dblVelocity = Math.Max(dblVelocity, Math.Sqrt(25.0 / ConvertDensityTo("lb/ft^3", cCondition)))
         End If
-        ' The first step of a sizing (ResizeMeter's order): a re-sized meter starts suitable again.
+        ' The first step of a sizing (SizeMeter's order): a re-sized meter starts suitable again.
         cMeters.ApplicationSuitability = True
         cMeters.MeterMinimumFlow = FlowAtVelocity(cMeters, dblVelocity, cCondition)
         cMeters.MeterMinimumFlowUnit = FlowUnit()
@@ -165,8 +165,7 @@ Module modSizing
     End Sub
 
     ''' <summary>
-    ''' Sizes one meter for cApplication: every figure and warning, in the order of
-    ''' frmSpecifyMeter.ResizeMeter.
+    ''' Sizes one meter for cApplication: every figure and warning.
     ''' </summary>
     Public Sub SizeMeter(ByRef cMeters As clsSizedMeters)
         MinimumFlow(cMeters)
