@@ -90,7 +90,8 @@ Public Class frmPrint
         End With
         colPrintLines.Add("Warnings: " & cMeter.SpecifiedMeterWarnings)
         colPrintLines.Add("Serial number: " & cMeter.SerialNumber)
-        colPrintLines.Add("Notes: " & cMeter.SpecialNotes)
+        ' Each line of the notes is an entry of its own, so that a page can break between them.
+        colPrintLines.AddRange(("Notes: " & cMeter.SpecialNotes).Split({vbCrLf, vbLf, vbCr}, StringSplitOptions.None))
     End Sub
 
     ''' <summary>

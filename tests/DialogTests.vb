@@ -56,26 +56,38 @@ Public Class DialogTests
         End Function
     End Class
 
+    ''' <summary>
+    ''' Every line of a note longer than a page is printed, and nothing past the page. The note's
+    ''' lines are rules of underscores: each one drawn is a row of ink wider than any word.
+    ''' </summary>
     <Fact>
-    Public Sub PagesOfAPrinterInPointsHaveNothingDrawnPastThePage()
+    Public Sub PagesOfAPrinterInPointsHoldEveryNoteLineAndNothingPastThePage()
         StartProgram()
         For Each sFluid As String In {"V", "T", "M"}
             colSpecifiedMeters.Add(NewMeter("DVH", sFluid, "08", "1", False))
         Next
+        colSpecifiedMeters(3).SpecialNotes = String.Join(vbCrLf, Enumerable.Repeat(New String("_"c, 40), 70))
         Using frmPrintSizing As New frmPrint
             Dim ctlPrinter As New PointPagesController
-            Dim iOutside As Integer
+            Dim iOutside, iRules, iRun As Integer
+            Dim bRule, bRuleAbove As Boolean
             frmPrintSizing.PrintCustomerData(colSpecifiedMeters)
             frmPrintSizing.docApplication.PrintController = ctlPrinter
             frmPrintSizing.docApplication.Print()
             For Each bmpPage As System.Drawing.Bitmap In ctlPrinter.colPages
                 For y As Integer = 0 To bmpPage.Height - 1
+                    bRule = False
                     For x As Integer = 0 To bmpPage.Width - 1
                         If (x > bmpPage.Width * 0.72 Or y > bmpPage.Height * 0.72) AndAlso bmpPage.GetPixel(x, y).A > 0 Then iOutside += 1
+                        iRun = If(bmpPage.GetPixel(x, y).A > 0, iRun + 1, 0)
+                        If iRun >= 100 Then bRule = True
                     Next
+                    If bRule And Not bRuleAbove Then iRules += 1
+                    bRuleAbove = bRule
                 Next
             Next
             Assert.Equal(0, iOutside)
+            Assert.Equal(70, iRules)
         End Using
     End Sub
 
