@@ -77,6 +77,7 @@ Public Class DialogTests
             For Each bmpPage As System.Drawing.Bitmap In ctlPrinter.colPages
                 For y As Integer = 0 To bmpPage.Height - 1
                     bRule = False
+                    iRun = 0
                     For x As Integer = 0 To bmpPage.Width - 1
                         If (x > bmpPage.Width * 0.72 Or y > bmpPage.Height * 0.72) AndAlso bmpPage.GetPixel(x, y).A > 0 Then iOutside += 1
                         iRun = If(bmpPage.GetPixel(x, y).A > 0, iRun + 1, 0)
