@@ -103,8 +103,7 @@ Public Class DialogTests
                                              frm.btnSave.PerformClick()
                                          End Sub)
             ' The main window's New Customer button.
-            GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(fmApplication.ToolBar1,
-                New Object() {New ToolBarButtonClickEventArgs(fmApplication.ToolBar1.Buttons(8))})
+            Raise(fmApplication.ToolBar1, "OnButtonClick", New ToolBarButtonClickEventArgs(fmApplication.ToolBar1.Buttons(8)))
         Next
         fmApplication.Dispose()
         Dim iFirst As Integer = CInt(cCustomer.CustomerIndex) - 1

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The Specify Meter screen, set up the way the main window sets it up for a sized meter.
 ''' </summary>
@@ -46,13 +44,6 @@ Public Class SpecifyMeterTests
     Private Function Meter(ByVal iIndex As Integer) As clsSpecifiedMeter
         Return CType(colSpecifiedMeters(iIndex), clsSpecifiedMeter)
     End Function
-
-    ''' <summary>
-    ''' Raises a control's event as a user's action does, through its protected On... method.
-    ''' </summary>
-    Private Sub Raise(ByVal oControl As Object, ByVal sMethod As String, ByVal e As EventArgs)
-        oControl.GetType().GetMethod(sMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oControl, New Object() {e})
-    End Sub
 
     <Fact>
     Public Sub InlineModelCodeFollowsTheChoices()

@@ -71,6 +71,13 @@ Module TestHelpers
         Next
     End Sub
 
+    ''' <summary>
+    ''' Raises a control's event as a user's action does, through its protected On... method.
+    ''' </summary>
+    Public Sub Raise(ByVal oControl As Object, ByVal sMethod As String, ByVal e As EventArgs)
+        oControl.GetType().GetMethod(sMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oControl, New Object() {e})
+    End Sub
+
     Private Function FindButton(ByVal parent As Control, ByVal sText As String) As Button
         For Each c As Control In parent.Controls
             If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = sText Then Return DirectCast(c, Button)
