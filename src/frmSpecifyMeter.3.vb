@@ -381,7 +381,7 @@ Partial Public Class frmSpecifyMeter
         ElseIf sIndex = "L" Then
 
             'only change the output signal if the user changed it to anything there is only one choice of out put signal
-            UpdateOutputSignalCombo(dsDataSetM22Features, cboM22OutputSignal, txtM23OutputSignal, "OutputSignal", txtM22ProcessFluid.Text, txtM22InputPower.Text)
+            UpdateOutputSignalCombo(dsDataSetM22Features, cboM22OutputSignal, txtM22OutputSignal, "OutputSignal", txtM22ProcessFluid.Text, txtM22InputPower.Text)
 
         End If
 

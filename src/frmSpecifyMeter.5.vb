@@ -44,7 +44,7 @@ Partial Public Class frmSpecifyMeter
 			myDataView.Table = dsgDataSetUnits.Tables("mass")
 			myDataView.Sort = "abbrv ASC"
 			iIndex = myDataView.Find(cApplication.cProcessCondMin.FlowRateUnit)
-			If iIndex = 0 Then
+			If iIndex = -1 Then
 				minFlowRow(1) = Format(.MeterMinimumFlow, cDefaults.VolumeDisplayDigitsFormat.ToString) & " " & .MeterMinimumFlowUnit
 			Else
 				minFlowRow(1) = Format(.MeterMinimumFlow, cDefaults.MassDisplayDigitsFormat.ToString) & " " & .MeterMinimumFlowUnit
@@ -53,7 +53,7 @@ Partial Public Class frmSpecifyMeter
 			myDataView.Table = dsgDataSetUnits.Tables("mass")
 			myDataView.Sort = "abbrv ASC"
 			iIndex = myDataView.Find(cApplication.cProcessCondMin.FlowRateUnit)
-			If iIndex = 0 Then
+			If iIndex = -1 Then
 				maxFlowRow(1) = Format(.MeterMaximumFlow, cDefaults.VolumeDisplayDigitsFormat.ToString) & " " & .MeterMaximumFlowUnit
 			Else
 				maxFlowRow(1) = Format(.MeterMaximumFlow, cDefaults.MassDisplayDigitsFormat.ToString) & " " & .MeterMaximumFlowUnit
@@ -386,7 +386,7 @@ Partial Public Class frmSpecifyMeter
 
 
             If cApplication.ApplicationFluidType = "Other Gas" Then
-                SetupOtherGasProperties(OleDbConNewAppUpdate, OleDbDaOtherLiquids, cApplication.ApplicationFluid)
+                SetupOtherGasProperties(OleDbConNewAppUpdate, OleDbDaOtherGas, cApplication.ApplicationFluid)
             ElseIf cApplication.ApplicationFluidType = "Other Liquid" Then
                 SetupOtherLiquidProperties(OleDbConNewAppUpdate, OleDbDaOtherLiquids, cApplication.ApplicationFluid)
             End If
@@ -427,6 +427,7 @@ Partial Public Class frmSpecifyMeter
                     iCustIndex = cCustomer.GetCustomerIndex(OleDbConNewApps, OleDbDaNewApps, foo.DataGrid1.CurrentRowIndex)
                     cCustomer.ReadCustomerInformation(OleDbConNewApps, OleDbDaNewApps, iCustIndex)
                 End If
+                foo.Dispose()
             End If
         End If
 

@@ -101,7 +101,7 @@ Partial Public Class frmSpecifyMeter
 
 
         dgAvailableAccessories.DataSource = cSpecMeter.AvailableAccessories.Tables("Accessories")
-        dsSelectedAccessories = cSpecMeter.AvailableAccessories
+        dsAvailableAccessories = cSpecMeter.AvailableAccessories
         i = dsSelectedAccessories.Tables.Item(0).Rows.Count
         'get the specified meter warnings
         txtSpecifiedMeterWarnings.Text = cSpecMeter.SpecifiedMeterWarnings.ToString
@@ -180,7 +180,7 @@ Partial Public Class frmSpecifyMeter
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Dim i As Integer
 
-        ' An Integer argument removes by position, not by the string key given in AddToCollection.
+        ' An Integer argument removes by position.
         colSpecifiedMeters.Remove(iMeterIndex)
         cCurrentlySpecifiedMeter = Nothing
         ' Deleting the only remaining meter closes the form.
@@ -463,13 +463,12 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     ''' <summary>
-    ''' Appends the current meter and makes it the current position. Its key is its 1-based position
-    ''' as a string. Collection.Add throws ArgumentException if that key already exists.
+    ''' Appends the current meter and makes it the current one (iMeterIndex, its 1-based position).
     ''' </summary>
     Public Sub AddToCollection()
 
         iMeterIndex = colSpecifiedMeters.Count + 1
-        colSpecifiedMeters.Add(cCurrentlySpecifiedMeter, CStr(iMeterIndex))
+        colSpecifiedMeters.Add(cCurrentlySpecifiedMeter)
 
         bApplicationChangesMade = True
         btnDatabaseStore.Enabled = True
@@ -669,6 +668,9 @@ Partial Public Class frmSpecifyMeter
                 sCableLength = txtM23ElectronicsMounting.Text.ToString
                 cCurrentlySpecifiedMeter.ElectronicsMounting = txtM23ElectronicsMounting.Text.ToString
                 bApplicationChangesMade = True
+                btnDatabaseStore.Enabled = True
+                ToolBar1.Buttons.Item(6).Enabled = True
+                mnuStoreToDatabase.Enabled = True
                 ' Focus moves on only after a value has been parsed and stored.
                 txtM23DisplayOption.Focus()
             Catch

@@ -47,6 +47,9 @@ Partial Public Class frmSpecifyMeter
             cCurrentlySpecifiedMeter.ElectronicsMounting = txtM22ElectronicsMountingM22.Text.ToString
 
             bApplicationChangesMade = True
+            btnDatabaseStore.Enabled = True
+            ToolBar1.Buttons.Item(6).Enabled = True
+            mnuStoreToDatabase.Enabled = True
 
             txtM22InputPower.Focus()
 
@@ -133,9 +136,9 @@ Partial Public Class frmSpecifyMeter
         Dim sMessage As String
         Dim descrip As String
 
-        ' InStr is case-sensitive. Only entries whose text contains "Flange" are mapped; any other
-        ' selection changes nothing on the meter.
-        lFoundPCUnit = InStr(cboM23ProcessConnection.Text.ToString, "Flange")
+        ' Every entry is mapped, the NPT threads as well as the flanges; with no entry chosen
+        ' (SelectedIndex -1) nothing on the meter changes.
+        lFoundPCUnit = cboM23ProcessConnection.SelectedIndex + 1
 
         If lFoundPCUnit > 0 Then
             sMessage = ""

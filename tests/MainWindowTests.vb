@@ -98,19 +98,24 @@ Public Class MainWindowTests
         Dim fmApplication As frmApplication = WaterApplicationWindow()
         Dim sStatus As String = ""
         Dim bPrevious As Boolean
-        colSpecifiedMeters.Add(New clsSpecifiedMeter With {.ParentNumber = "DVE", .MeterSizeName = "4"""})
+        colSpecifiedMeters.Add(New clsSpecifiedMeter With {.ParentNumber = "DVE", .MeterSizeName = "4""", .InsideDiameter = 3.826, .InsidiameterUnit = "in"})
         fmApplication.UpdateCalculatedData()
         fmApplication.Show()
         SpecifyMeter(fmApplication, 4, Sub(fmSpecify)
                                            sStatus = fmSpecify.StatusBar1.Panels(0).Text
                                            bPrevious = fmSpecify.btnPrevious.Enabled
+                                           ' The first meter is deleted, so the next one added is the second again.
+                                           fmSpecify.btnPrevious.PerformClick()
+                                           fmSpecify.btnDelete.PerformClick()
                                            fmSpecify.Close()
                                        End Sub)
+        SpecifyMeter(fmApplication, 5, Sub(fmSpecify) fmSpecify.Close())
         Assert.Equal("2 of 2", sStatus)
         Assert.True(bPrevious)
-        Dim cMeter As clsSpecifiedMeter = colSpecifiedMeters(2)
+        Dim cMeter As clsSpecifiedMeter = colSpecifiedMeters(1)
         Assert.Equal("DVH", cMeter.ParentNumber)
         Assert.Equal(CStr(dsgDataSetMeters.Tables("Inline").Rows(4)("name")), cMeter.MeterSizeName)
+        Assert.Equal(CStr(dsgDataSetMeters.Tables("Inline").Rows(5)("name")), CType(colSpecifiedMeters(2), clsSpecifiedMeter).MeterSizeName)
     End Sub
 
     <Fact>
