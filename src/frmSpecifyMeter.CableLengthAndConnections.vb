@@ -7,7 +7,7 @@ Partial Public Class frmSpecifyMeter
 
     Private Sub txtM22ElectronicsMountingM22_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtM22ElectronicsMountingM22.LostFocus
         Dim dblVal As Double
-        Dim sOrderCode As String
+        Dim sCableLength As String
 
         ' An empty box is left empty and the handler returns early, so UpdateForm is not called
         ' and the meter's ElectronicsMounting is left unchanged.
@@ -32,7 +32,7 @@ Partial Public Class frmSpecifyMeter
 
             ' Keep the numeric text here, because the next lines overwrite the box with the
             ' order-code prefix.
-            sOrderCode = txtM22ElectronicsMountingM22.Text.ToString
+            sCableLength = txtM22ElectronicsMountingM22.Text.ToString
             If Trim(cboM22ElectronicsMounting.Text) = "remote incl. LCD Display IP 65 / Nema 4" Then
                 txtM22ElectronicsMountingM22.Text = "R"
             Else
@@ -42,7 +42,7 @@ Partial Public Class frmSpecifyMeter
             ' CInt rounds to the nearest integer (halves go to even), so 16.6 becomes "R(17)" for
             ' the remote option and "3(17)" otherwise. A length of 0 gives "3()", because the "##"
             ' format shows no digits for zero.
-            txtM22ElectronicsMountingM22.Text = txtM22ElectronicsMountingM22.Text & "(" & Format(CInt(sOrderCode.ToString), "##") & ")"
+            txtM22ElectronicsMountingM22.Text = txtM22ElectronicsMountingM22.Text & "(" & Format(CInt(sCableLength.ToString), "##") & ")"
 
             cCurrentlySpecifiedMeter.ElectronicsMounting = txtM22ElectronicsMountingM22.Text.ToString
 

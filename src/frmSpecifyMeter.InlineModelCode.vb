@@ -366,7 +366,7 @@ Partial Public Class frmSpecifyMeter
         Dim iIndex As Int32
         ' Holds the input power code from before this change, so the test below can tell when the
         ' user is switching away from L.
-        Dim sIndex As String = txtM22InputPower.Text
+        Dim sPreviousInputPower As String = txtM22InputPower.Text
 
         dv.Table = dsDataSetM22Features.Tables("InputPower")
         dv.Sort = "description ASC"
@@ -378,7 +378,7 @@ Partial Public Class frmSpecifyMeter
         ' case, or when the previous code was L. Other power changes keep the current list.
         If InStr(cboM22InputPower.Text, "loop", CompareMethod.Text) > 0 Then
             UpdateOutputSignalCombo(dsDataSetM22Features, cboM22OutputSignal, txtM22OutputSignal, "OutputSignal", txtM22ProcessFluid.Text, txtM22InputPower.Text)
-        ElseIf sIndex = "L" Then
+        ElseIf sPreviousInputPower = "L" Then
 
             'only change the output signal if the user changed it to anything there is only one choice of out put signal
             UpdateOutputSignalCombo(dsDataSetM22Features, cboM22OutputSignal, txtM22OutputSignal, "OutputSignal", txtM22ProcessFluid.Text, txtM22InputPower.Text)

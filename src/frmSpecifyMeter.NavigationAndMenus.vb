@@ -120,16 +120,16 @@ Partial Public Class frmSpecifyMeter
         Try
             Dim dvData As New DataView
             Dim j As Integer
-            Dim sOrderCode As String
+            Dim sDescription As String
 
             dvData.Table = dsDataSet.Tables(sTable)
             ' DataView.Find searches the sort key, so the sort must be on ordercode for the lookup
             ' to match order codes.
             dvData.Sort = "ordercode ASC"
             j = dvData.Find(sData)
-            sOrderCode = dvData.Item(j)("description")
+            sDescription = dvData.Item(j)("description")
             dvData.Dispose()
-            Return sOrderCode
+            Return sDescription
         Catch
             Return "V"
         End Try

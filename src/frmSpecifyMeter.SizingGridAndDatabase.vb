@@ -17,9 +17,9 @@ Partial Public Class frmSpecifyMeter
 		Dim iIndex As Integer
 		' Each row array has four cells: 0 is the label, 1 the value, 2 the warning, and 3 is
 		' never set.
-		Dim FirstRow(3), SecondRow(3), usableMeterRow(3), minFlowRow(3), maxFlowRow(3), pressureDropRow(3), minReynoldsRow(3), maxReynoldsRow(3), minVelRow(3), nomVelRow(3), maxVelRow(3) As String
-		FirstRow(0) = "Meter Type"
-		SecondRow(0) = "Size"
+		Dim meterTypeRow(3), sizeRow(3), usableMeterRow(3), minFlowRow(3), maxFlowRow(3), pressureDropRow(3), minReynoldsRow(3), maxReynoldsRow(3), minVelRow(3), nomVelRow(3), maxVelRow(3) As String
+		meterTypeRow(0) = "Meter Type"
+		sizeRow(0) = "Size"
 		usableMeterRow(0) = "Usable Meter"
 		minFlowRow(0) = "Meter Minimum Flow"
 		maxFlowRow(0) = "Meter Maximum Flow"
@@ -33,11 +33,11 @@ Partial Public Class frmSpecifyMeter
 		maxVelRow(0) = "Max Velocity @ " & cApplication.cProcessCondMax.FlowRateValue & " " & cApplication.cProcessCondMax.FlowRateUnit & "/" & cApplication.cProcessCondMax.FlowRateTime
 		With cMeter
 			If .MeterType = "MODEL_M22" Then
-				FirstRow(1) = "In-line"
-				SecondRow(1) = .cMeterM22.MeterSizeName
+				meterTypeRow(1) = "In-line"
+				sizeRow(1) = .cMeterM22.MeterSizeName
 			Else
-				FirstRow(1) = "Insertion"
-				SecondRow(1) = .cMeterM23.MeterSizeName
+				meterTypeRow(1) = "Insertion"
+				sizeRow(1) = .cMeterM23.MeterSizeName
 			End If
 			usableMeterRow(1) = .ApplicationWarning
 
@@ -67,7 +67,7 @@ Partial Public Class frmSpecifyMeter
 			nomVelRow(1) = Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat.ToString) & " " & .NominalVelocityUnit
 			maxVelRow(1) = Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat.ToString) & " " & .MaximumVelocityUnit
 
-			SecondRow(2) = "Warnings                                                              "
+			sizeRow(2) = "Warnings                                                              "
 			minFlowRow(2) = .MinFlowWarning
 			maxFlowRow(2) = .MaxFlowWarning
 			pressureDropRow(2) = .PressureDropWarning
@@ -82,8 +82,8 @@ Partial Public Class frmSpecifyMeter
 			' Clearing first lets this be called repeatedly without stacking duplicate rows.
 			.Rows.Clear()
 			.RowHeadersVisible = False
-			.Rows.Add(FirstRow)
-			.Rows.Add(SecondRow)
+			.Rows.Add(meterTypeRow)
+			.Rows.Add(sizeRow)
 			.Rows.Add(usableMeterRow)
 			.Rows.Add(minFlowRow)
 			.Rows.Add(maxFlowRow)
@@ -107,7 +107,7 @@ Partial Public Class frmSpecifyMeter
         'collects all of the Specified Meter information
         '*MODIFIED*08/22/2011
         Dim bCollected As Boolean = False
-        Dim goodSpecifiedMeter As Boolean
+        Dim bDataMissing As Boolean
 
 
         ' "DVH" selects the M22 (in-line) panel; every other parent number is read from the M23
@@ -115,7 +115,7 @@ Partial Public Class frmSpecifyMeter
         If cSpecifiedMeter.ParentNumber = "DVH" Then
             '******** M22(In-Line Style) Specified Meter
             ' insure that critical data is present
-            goodSpecifiedMeter = (txtM22ParentModelNumber.Text = "" _
+            bDataMissing = (txtM22ParentModelNumber.Text = "" _
             Or txtM22ProcessFluid.Text = "" _
             Or txtM22MeterSize.Text = "" _
             Or txtM22Flange.Text = "" _
@@ -124,10 +124,10 @@ Partial Public Class frmSpecifyMeter
             Or txtM22OutputSignal.Text = "" _
             Or txtM22ProcessTemperature.Text = "" _
             Or txtM22PressureTransducer.Text = "")
-            ' goodSpecifiedMeter is True when any required field is blank. In that case the
+            ' bDataMissing is True when any required field is blank. In that case the
             ' function returns False and leaves cSpecifiedMeter unchanged. Tag number, material
             ' and display option may be blank.
-            If goodSpecifiedMeter Then Return bCollected
+            If bDataMissing Then Return bCollected
             bCollected = True
             With cSpecifiedMeter
                 .TagNumber = txtM22TagNumber.Text
@@ -148,7 +148,7 @@ Partial Public Class frmSpecifyMeter
             End With
         Else
             '******** M23 Style Specified Meter
-            goodSpecifiedMeter = (txtM23ParentModelNumber.Text = "" _
+            bDataMissing = (txtM23ParentModelNumber.Text = "" _
             Or txtM23ProcessFluid.Text = "" _
             Or txtM23ProbeLength.Text = "" _
             Or txtM23ElectronicsMounting.Text = "" _
@@ -157,7 +157,7 @@ Partial Public Class frmSpecifyMeter
             Or txtM23ProcessTemperature.Text = "" _
             Or txtM23ProcessConnection.Text = "" _
             Or txtM23PressureTransducer.Text = "")
-            If goodSpecifiedMeter Then Return bCollected
+            If bDataMissing Then Return bCollected
             bCollected = True
             With cSpecifiedMeter
                 .TagNumber = txtM23TagNumber.Text
@@ -353,22 +353,22 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Private Function LoadApplicationFromDatabase() As Boolean
-        Dim foo As New frmDataBaseOpen
+        Dim fmDataBaseOpen As New frmDataBaseOpen
 
-        foo.DataGrid1.PreferredColumnWidth = 85
-        foo.DataGrid1.DataSource = foo.dsAppOpenOnly.Application
-        foo.DataGrid1.Tag = "ApplicationFind"
+        fmDataBaseOpen.DataGrid1.PreferredColumnWidth = 85
+        fmDataBaseOpen.DataGrid1.DataSource = fmDataBaseOpen.dsAppOpenOnly.Application
+        fmDataBaseOpen.DataGrid1.Tag = "ApplicationFind"
 
-        foo.ShowDialog()
+        fmDataBaseOpen.ShowDialog()
         LoadApplicationFromDatabase = False
         ' CurrentRowIndex is -1 when no row was chosen; an OK without a row loads nothing and
         ' returns False.
-        If foo.btnOpen.DialogResult = System.Windows.Forms.DialogResult.OK And foo.DataGrid1.CurrentRowIndex <> -1 Then
+        If fmDataBaseOpen.btnOpen.DialogResult = System.Windows.Forms.DialogResult.OK And fmDataBaseOpen.DataGrid1.CurrentRowIndex <> -1 Then
 
             ' True is set before the reads below run, so a read that throws leaves the caller
             ' without a return value.
             LoadApplicationFromDatabase = True
-            cApplication.GetApplicationInformation(OleDbConNewAppUpdate, OleDbDaApplication, foo.DataGrid1.CurrentRowIndex)
+            cApplication.GetApplicationInformation(OleDbConNewAppUpdate, OleDbDaApplication, fmDataBaseOpen.DataGrid1.CurrentRowIndex)
             ' A company name of a single space marks an application with no customer. Clearing the
             ' index to "" here is what makes StoreToDatabase offer to associate a customer.
             If cCustomer.CompanyName <> " " Then
@@ -393,7 +393,7 @@ Partial Public Class frmSpecifyMeter
 
         End If
         ' The chosen row index has already been used, so the dialog can be released here.
-        foo.Dispose()
+        fmDataBaseOpen.Dispose()
 
     End Function
 
@@ -403,7 +403,7 @@ Partial Public Class frmSpecifyMeter
 
     Private Sub StoreToDatabase()
         Dim toOpen As MsgBoxResult
-        Dim foo As frmDataBaseOpen
+        Dim fmDataBaseOpen As frmDataBaseOpen
         Dim iCustIndex As Integer
 
         If cApplication.ApplicationName.ToString = "" Then
@@ -419,15 +419,15 @@ Partial Public Class frmSpecifyMeter
         If cCustomer.CustomerIndex = "" Then
             toOpen = MsgBox("A customer is not associatied with this application." & vbCr & "Associate a customer?", MsgBoxStyle.YesNo, "Associate a customer")
             If toOpen = MsgBoxResult.Yes Then
-                foo = New frmDataBaseOpen
-                foo.DataGrid1.DataSource = foo.dsDataSetCustomer.Customer
-                foo.ShowDialog()
-                If foo.btnOpen.DialogResult = System.Windows.Forms.DialogResult.OK Then
+                fmDataBaseOpen = New frmDataBaseOpen
+                fmDataBaseOpen.DataGrid1.DataSource = fmDataBaseOpen.dsDataSetCustomer.Customer
+                fmDataBaseOpen.ShowDialog()
+                If fmDataBaseOpen.btnOpen.DialogResult = System.Windows.Forms.DialogResult.OK Then
                     ' The customer index comes from the row chosen in the customer grid.
-                    iCustIndex = cCustomer.GetCustomerIndex(OleDbConNewApps, OleDbDaNewApps, foo.DataGrid1.CurrentRowIndex)
+                    iCustIndex = cCustomer.GetCustomerIndex(OleDbConNewApps, OleDbDaNewApps, fmDataBaseOpen.DataGrid1.CurrentRowIndex)
                     cCustomer.ReadCustomerInformation(OleDbConNewApps, OleDbDaNewApps, iCustIndex)
                 End If
-                foo.Dispose()
+                fmDataBaseOpen.Dispose()
             End If
         End If
 

@@ -29,13 +29,13 @@ Module modMain
         Try
             Dim stmpName As String
             Dim i As Integer
-            Dim len_Renamed As Integer
+            Dim iLength As Integer
             ' user specified a document to open at startup
             stmpName = Environment.CommandLine.ToString
-            len_Renamed = Len(stmpName)
+            iLength = Len(stmpName)
             i = InStr(stmpName, ".exe", CompareMethod.Text)
             ' Keeps all that follows ".exe", less the spaces and quotes around the file name.
-            stmpName = Mid(stmpName, i + 4, len_Renamed)
+            stmpName = Mid(stmpName, i + 4, iLength)
             stmpName = stmpName.Trim(""""c, " "c)
             LoadApplicationData(stmpName.ToString)
             myform.UpdateFormWithApp()
