@@ -88,7 +88,6 @@ Partial Public Class frmSpecifyMeter
 #Region "Remote Electronics Mounting"
 
     Private Sub cboM22Flange_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboM22Flange.SelectionChangeCommitted
-        Dim dv As DataView
         Dim iIndex As Integer
         Dim sMessage As String
 
@@ -132,7 +131,6 @@ Partial Public Class frmSpecifyMeter
     Private Sub cboM23ProcessConnection_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboM23ProcessConnection.SelectionChangeCommitted
         Dim lFoundPCUnit As Integer
         Dim dv As DataView
-        Dim sSearchDescription As String
         Dim sMessage As String
         Dim descrip As String
 

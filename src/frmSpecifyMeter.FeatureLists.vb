@@ -14,8 +14,6 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Public Sub SetupMeterAccessories(ByVal MeterType As String)
-        dsAvailableAccessories = Nothing
-        dsAvailableAccessories = New DataSet
 
         ' Only "MODEL_M22" gets the in-line list; any other type, including an empty string, gets
         ' the insertion list.
@@ -31,8 +29,6 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Public Sub LoadMeterAccessories(ByVal MeterType As String)
-        dsAvailableAccessories = Nothing
-        dsAvailableAccessories = New DataSet
 
         ' Unlike SetupMeterAccessories, "DVH" also gets the in-line list here, and neither the
         ' grid nor the specified meter is updated.
@@ -176,14 +172,7 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Public Sub SetupMeterFlange()
-        Dim X As Integer
         Dim sFlangeCode As String
-
-        If cboM22Size.SelectedIndex > 6 Then
-            X = 1
-        Else
-            X = 0
-        End If
 
         sFlangeCode = cCurrentlySpecifiedMeter.ProcessConnection_Flange.ToString
 

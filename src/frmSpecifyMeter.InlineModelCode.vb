@@ -118,20 +118,15 @@ Partial Public Class frmSpecifyMeter
 
             If result = MsgBoxResult.Yes Then
 
-                cCurrentlySpecifiedMeter = Nothing
                 cCurrentlySpecifiedMeter = New clsSpecifiedMeter
 
                 txtM22ParentModelNumber.Text = "DVE"
                 cCurrentlySpecifiedMeter.ParentNumber = "DVE"
 
-                dsAvailableAccessories = Nothing
-                dsAvailableAccessories = New DataSet
                 ' The grid works on a copy, so dsInsertionAccessories keeps its full list for the
                 ' next new meter.
                 dsAvailableAccessories = dsInsertionAccessories.Copy
 
-                dsSelectedAccessories = Nothing
-                dsSelectedAccessories = New DataSet
                 dsSelectedAccessories = cCurrentlySpecifiedMeter.SelectedAccessories
 
                 dgSelectedAccessories.DataSource = dsSelectedAccessories.Tables("Accessories")
@@ -319,7 +314,6 @@ Partial Public Class frmSpecifyMeter
             dv.Sort = "description ASC"
             iRow = dv.Find(cboM22Size.Text)
             txtM22MeterSize.Text = dv.Item(iRow).Item("ordercode")
-            txtM22MeterSize.Text = txtM22MeterSize.Text
         Catch
 
         End Try
@@ -337,9 +331,6 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Private Sub cboM22ElectronicsMounting_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboM22ElectronicsMounting.SelectedIndexChanged
-        Dim dv As DataView = New DataView
-        Dim iIndex As Int32 = 0
-
         Call VerifyDalvetoDisplayCode()
         UpdateModelCode()
 
@@ -355,9 +346,6 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Private Sub cboM22DisplayOption_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboM22DisplayOption.SelectedIndexChanged
-        Dim dv As DataView = New DataView
-        Dim iIndex As Int32 = 0
-
         UpdateModelCode()
     End Sub
 
@@ -515,9 +503,6 @@ Partial Public Class frmSpecifyMeter
     'this routine gets the order codes and updates the txtModelCode.text to display the current model code
     Sub UpdateModelCode()
 
-        Dim sMC As TextBox
-        Dim AdjSS As Integer
-
         ' Warnings are recalculated only when CollectSpecifiedMeterData succeeds. Otherwise the
         ' previous warning text stays on screen.
         If CollectSpecifiedMeterData(cCurrentlySpecifiedMeter) Then
@@ -526,54 +511,51 @@ Partial Public Class frmSpecifyMeter
         End If
 
         txtModelCode.Clear()
-        sMC = txtModelCode
 
         If cCurrentlySpecifiedMeter.ParentNumber = "DVH" Then
 
 
             ' Field order here fixes each position in the inline model code. The display option
             ' has no field in it.
-            sMC.Text = sMC.Text & txtM22ParentModelNumber.Text & "-"
-            sMC.Text = sMC.Text & txtM22ProcessFluid.Text
-            sMC.Text = sMC.Text & txtM22MeterSize.Text
-            sMC.Text = sMC.Text & txtM22Flange.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22ParentModelNumber.Text & "-"
+            txtModelCode.Text = txtModelCode.Text & txtM22ProcessFluid.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22MeterSize.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22Flange.Text
             ' The material field comes from the combo text, not from txtM22Material. Only the
             ' exact trimmed text "st.st. 1.4404 / 316 L" gives S, and every other choice gives X.
             If Trim(cboM22Material.Text) = "st.st. 1.4404 / 316 L" Then          'Material
-                sMC.Text = sMC.Text & "S"
+                txtModelCode.Text = txtModelCode.Text & "S"
             Else
-                sMC.Text = sMC.Text & "X"
+                txtModelCode.Text = txtModelCode.Text & "X"
             End If
-            sMC.Text = sMC.Text & txtM22ElectronicsMountingM22.Text
-            sMC.Text = sMC.Text & txtM22InputPower.Text
-            sMC.Text = sMC.Text & txtM22OutputSignal.Text
-            sMC.Text = sMC.Text & txtM22ProcessTemperature.Text
-            sMC.Text = sMC.Text & txtM22PressureTransducer.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22ElectronicsMountingM22.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22InputPower.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22OutputSignal.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22ProcessTemperature.Text
+            txtModelCode.Text = txtModelCode.Text & txtM22PressureTransducer.Text
 
         Else
             ' In the insertion code the process connection goes last, after the pressure field.
-            sMC.Text = sMC.Text & txtM23ParentModelNumber.Text & "-"
-            sMC.Text = sMC.Text & txtM23ProcessFluid.Text
-            sMC.Text = sMC.Text & txtM23ProbeLength.Text
-            sMC.Text = sMC.Text & txtM23ElectronicsMounting.Text
-            sMC.Text = sMC.Text & txtM23InputPower.Text
-            sMC.Text = sMC.Text & txtM23OutputSignal.Text
-            sMC.Text = sMC.Text & txtM23ProcessTemperature.Text
-            sMC.Text = sMC.Text & txtM23PressureTransducer.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23ParentModelNumber.Text & "-"
+            txtModelCode.Text = txtModelCode.Text & txtM23ProcessFluid.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23ProbeLength.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23ElectronicsMounting.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23InputPower.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23OutputSignal.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23ProcessTemperature.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23PressureTransducer.Text
 
             'look how many characters the process connection code has.
             'if it has two then strip out the first character
 
-            AdjSS = txtM23ProcessConnection.Text.Length
             ' The shortened code is written back into txtM23ProcessConnection, so a later rebuild
             ' sees one character and leaves it alone. Codes of any other length pass through
             ' unchanged. Example: "12" becomes "2".
-            If txtM23ProcessConnection.Text <> "" And AdjSS = 2 Then
+            If txtM23ProcessConnection.Text <> "" And txtM23ProcessConnection.Text.Length = 2 Then
                 txtM23ProcessConnection.Text = txtM23ProcessConnection.Text.Substring(1)
             End If
-            sMC.Text = sMC.Text & txtM23ProcessConnection.Text
+            txtModelCode.Text = txtModelCode.Text & txtM23ProcessConnection.Text
         End If
-        sMC = Nothing
     End Sub
 
     Private Sub cboM23ParentModelNumber_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboM23ParentModelNumber.SelectedIndexChanged
@@ -587,18 +569,13 @@ Partial Public Class frmSpecifyMeter
 
             If result = MsgBoxResult.Yes Then
 
-                cCurrentlySpecifiedMeter = Nothing
                 cCurrentlySpecifiedMeter = New clsSpecifiedMeter
 
                 txtM22ParentModelNumber.Text = "DVH"
                 cCurrentlySpecifiedMeter.ParentNumber = "DVH"
 
-                dsAvailableAccessories = Nothing
-                dsAvailableAccessories = New DataSet
                 dsAvailableAccessories = dsMeterAccessories.Copy
 
-                dsSelectedAccessories = Nothing
-                dsSelectedAccessories = New DataSet
                 dsSelectedAccessories = cCurrentlySpecifiedMeter.SelectedAccessories
 
                 dgSelectedAccessories.DataSource = dsSelectedAccessories.Tables("Accessories")

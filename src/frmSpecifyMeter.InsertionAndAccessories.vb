@@ -191,7 +191,6 @@ Partial Public Class frmSpecifyMeter
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Dim drNewAccessoryRow As DataRow
-        Dim sProcessFluid As String = cCurrentlySpecifiedMeter.ProcessFluid
         If dsAvailableAccessories.Tables("Accessories").Rows.Count <= 0 Then
             Exit Sub
         End If
@@ -206,7 +205,6 @@ Partial Public Class frmSpecifyMeter
         drNewAccessoryRow.Item("Qty") = CStr(1)
         drNewAccessoryRow.Item("OrderCode") = _
             CStr(cCurrentlySpecifiedMeter.AvailableAccessories.Tables(0).Rows(CInt(dgAvailableAccessories.CurrentRowIndex)).Item("ordercode"))
-        sProcessFluid = drNewAccessoryRow.Item("OrderCode")
 
         ' A V only meter (ProcessFluid V_METER) takes only A1 or A2, and any other takes only A3 or
         ' A4. A rejected row was never added, so both lists stay as they were.

@@ -12,7 +12,6 @@ Partial Public Class frmSpecifyMeter
     ''' the tag number text raises TextChanged, which marks the application as changed.
     ''' </summary>
     Private Sub UpdateForm(ByRef cSpecMeter As clsSpecifiedMeter)
-        Dim i As Integer
         Dim cSizedMeter As clsSizedMeters
         Dim cSizedMeterM23 As clsSizedMeters
 
@@ -23,7 +22,6 @@ Partial Public Class frmSpecifyMeter
 
             'Set process fluid
             cboM22ProcessFluid.Text = GetComboData(dsDataSetM22Features, "ProcessFluid", cSpecMeter.ProcessFluid.ToString)
-            i = InStr(cSpecMeter.ProbeLength_MeterSize.ToString, "-", CompareMethod.Text)
             ' Only the first two characters of ProbeLength_MeterSize are used as the size order
             ' code.
             cboM22Size.Text = GetComboData(dsDataSetM22Features, "Size", Mid(cSpecMeter.ProbeLength_MeterSize.ToString, 1, 2))
@@ -102,7 +100,6 @@ Partial Public Class frmSpecifyMeter
 
         dgAvailableAccessories.DataSource = cSpecMeter.AvailableAccessories.Tables("Accessories")
         dsAvailableAccessories = cSpecMeter.AvailableAccessories
-        i = dsSelectedAccessories.Tables.Item(0).Rows.Count
         'get the specified meter warnings
         txtSpecifiedMeterWarnings.Text = cSpecMeter.SpecifiedMeterWarnings.ToString
         'get the serial number
@@ -141,7 +138,6 @@ Partial Public Class frmSpecifyMeter
     ''' </summary>
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim i As Integer
-        Dim j As Integer
 
         'Reset the index based on whether the previous button or the next button is pressed
         iMeterIndex = iMeterIndex + 1
@@ -411,7 +407,6 @@ Partial Public Class frmSpecifyMeter
 
         Dim frmPrintSizingData As New frmPrint
         Dim objResult As DialogResult
-        Dim intAnswer As MsgBoxResult = MsgBoxResult.No
 
 
         frmPrintSizingData.PrintCustomerData(colSpecifiedMeters)
@@ -480,7 +475,6 @@ Partial Public Class frmSpecifyMeter
     ''' Shows cMeter as meter 1 of the view.
     ''' </summary>
     Public Sub SetupSpecifiedMeter(ByRef cMeter As clsSpecifiedMeter)
-        cCurrentlySpecifiedMeter = Nothing
         cCurrentlySpecifiedMeter = cMeter
         iMeterIndex = 1
         UpdateForm(cCurrentlySpecifiedMeter)
@@ -500,8 +494,8 @@ Partial Public Class frmSpecifyMeter
     Public Sub RemoveAvailableAccessories(ByRef cMeter As clsSpecifiedMeter)
         Dim i As Integer
         Dim j As Integer
-        Dim dsSelected As New DataSet
-        Dim dsAvailable As New DataSet
+        Dim dsSelected As DataSet
+        Dim dsAvailable As DataSet
 
         dsSelected = cMeter.SelectedAccessories
         LoadMeterAccessories((cMeter.ParentNumber))
@@ -648,7 +642,6 @@ Partial Public Class frmSpecifyMeter
     ''' </summary>
     Private Sub txtM23ElectronicsMounting_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtM23ElectronicsMounting.LostFocus
         Dim dblCableLength As Double
-        Dim sCableLength As String
 
         If txtM23ElectronicsMounting.Text.Length = 0 Then
             txtM23ElectronicsMounting.Text = ""
@@ -665,7 +658,6 @@ Partial Public Class frmSpecifyMeter
                            & "The value has been placed at the maximum of 17.0 meters.", _
                     MsgBoxStyle.Critical, "Cable Length Error")
                 End If
-                sCableLength = txtM23ElectronicsMounting.Text.ToString
                 cCurrentlySpecifiedMeter.ElectronicsMounting = txtM23ElectronicsMounting.Text.ToString
                 bApplicationChangesMade = True
                 btnDatabaseStore.Enabled = True
