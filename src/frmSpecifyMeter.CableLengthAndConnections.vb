@@ -21,18 +21,18 @@ Partial Public Class frmSpecifyMeter
             ' Under Option Strict Off this implicit string-to-Double conversion follows the
             ' current culture and throws for non-numeric text, which sends control to the Catch
             ' block.
-            dblVal = txtM22ElectronicsMountingM22.Text.ToString
+            dblVal = txtM22ElectronicsMountingM22.Text
             'Test length
 
             If dblVal > 17.0 Then
                 dblVal = 17.0
-                txtM22ElectronicsMountingM22.Text = Format(dblVal, cDefaults.LengthDisplayDigitsFormat.ToString)
+                txtM22ElectronicsMountingM22.Text = Format(dblVal, cDefaults.LengthDisplayDigitsFormat)
                 MsgBox("The remote cable length cannot be above 17.0 meters." & vbCr & "The value has been placed at the maximum of 17.0 meters.", vbCritical + vbOKOnly, "Cable Length Error")
             End If
 
             ' Keep the numeric text here, because the next lines overwrite the box with the
             ' order-code prefix.
-            sCableLength = txtM22ElectronicsMountingM22.Text.ToString
+            sCableLength = txtM22ElectronicsMountingM22.Text
             If Trim(cboM22ElectronicsMounting.Text) = "remote incl. LCD Display IP 65 / Nema 4" Then
                 txtM22ElectronicsMountingM22.Text = "R"
             Else
@@ -42,9 +42,9 @@ Partial Public Class frmSpecifyMeter
             ' CInt rounds to the nearest integer (halves go to even), so 16.6 becomes "R(17)" for
             ' the remote option and "3(17)" otherwise. A length of 0 gives "3()", because the "##"
             ' format shows no digits for zero.
-            txtM22ElectronicsMountingM22.Text = txtM22ElectronicsMountingM22.Text & "(" & Format(CInt(sCableLength.ToString), "##") & ")"
+            txtM22ElectronicsMountingM22.Text = txtM22ElectronicsMountingM22.Text & "(" & Format(CInt(sCableLength), "##") & ")"
 
-            cCurrentlySpecifiedMeter.ElectronicsMounting = txtM22ElectronicsMountingM22.Text.ToString
+            cCurrentlySpecifiedMeter.ElectronicsMounting = txtM22ElectronicsMountingM22.Text
 
             bApplicationChangesMade = True
             btnDatabaseStore.Enabled = True
@@ -57,7 +57,7 @@ Partial Public Class frmSpecifyMeter
             ' Leaving the box again when it already holds an order code such as "R(12)" fails the
             ' conversion. Text starting with "3", "L" or "R" is then kept silently instead of
             ' being cleared.
-            If Strings.Left(txtM22ElectronicsMountingM22.Text.ToString, 1) = "3" Or Strings.Left(txtM22ElectronicsMountingM22.Text.ToString, 1) = "L" Or Strings.Left(txtM22ElectronicsMountingM22.Text.ToString, 1) = "R" Then
+            If Strings.Left(txtM22ElectronicsMountingM22.Text, 1) = "3" Or Strings.Left(txtM22ElectronicsMountingM22.Text, 1) = "L" Or Strings.Left(txtM22ElectronicsMountingM22.Text, 1) = "R" Then
 
             Else
                 MsgBox("Value entered was not in the correct format." & vbCr & "Check the format.", vbCritical + vbOKOnly, "Cable Length Value Error")
@@ -140,7 +140,7 @@ Partial Public Class frmSpecifyMeter
 
         If lFoundPCUnit > 0 Then
             sMessage = ""
-            descrip = cboM23ProcessConnection.Text.ToString
+            descrip = cboM23ProcessConnection.Text
             ' The Case strings must match the combo text exactly, including the double space in
             ' one of them. Text that matches no Case keeps the previous ProcessConnection_Flange
             ' code.
@@ -214,7 +214,7 @@ Partial Public Class frmSpecifyMeter
             dv.Sort = "ordercode ASC"
             ' Find returns -1 when the code is missing from M23_featurelist. Every code assigned
             ' above must therefore exist in that table.
-            lFoundPCUnit = dv.Find(cCurrentlySpecifiedMeter.ProcessConnection_Flange.ToString)
+            lFoundPCUnit = dv.Find(cCurrentlySpecifiedMeter.ProcessConnection_Flange)
             ' Replace the combo text with the database description for the stored code, so the
             ' display matches what was saved on the meter.
             cboM23ProcessConnection.Text = dv.Item(lFoundPCUnit).Item("description")

@@ -174,7 +174,7 @@ Partial Public Class frmSpecifyMeter
     Public Sub SetupMeterFlange()
         Dim sFlangeCode As String
 
-        sFlangeCode = cCurrentlySpecifiedMeter.ProcessConnection_Flange.ToString
+        sFlangeCode = cCurrentlySpecifiedMeter.ProcessConnection_Flange
 
         ' The stored value may be a pressure class or its one-character code; both spellings map
         ' to the same item, and "0" shares item 0 with 150. Any other value leaves the current

@@ -269,7 +269,7 @@ Partial Public Class frmSpecifyMeter
 
         dv.Table = dsgDataSetMeters.Tables("Inline")
         dv.Sort = "name ASC"
-        dataViewIndex = dv.Find(cboM22Size.Text.ToString)
+        dataViewIndex = dv.Find(cboM22Size.Text)
 
         cmeters.cMeterM22.MeterSizeName = dv.Item(dataViewIndex).Item("name")
         cmeters.cMeterM22.MeterInsideDiameter = dv.Item(dataViewIndex).Item("InsideDia")

@@ -202,9 +202,9 @@ Partial Public Class frmSpecifyMeter
 
         drNewAccessoryRow = dsSelectedAccessories.Tables(0).NewRow
         ' Every accessory added starts at a quantity of 1.
-        drNewAccessoryRow.Item("Qty") = CStr(1)
+        drNewAccessoryRow.Item("Qty") = "1"
         drNewAccessoryRow.Item("OrderCode") = _
-            CStr(cCurrentlySpecifiedMeter.AvailableAccessories.Tables(0).Rows(CInt(dgAvailableAccessories.CurrentRowIndex)).Item("ordercode"))
+            CStr(cCurrentlySpecifiedMeter.AvailableAccessories.Tables(0).Rows(dgAvailableAccessories.CurrentRowIndex).Item("ordercode"))
 
         ' A V only meter (ProcessFluid V_METER) takes only A1 or A2, and any other takes only A3 or
         ' A4. A rejected row was never added, so both lists stay as they were.
@@ -219,7 +219,7 @@ Partial Public Class frmSpecifyMeter
         End If
 
         drNewAccessoryRow.Item("description") = _
-        CStr(cCurrentlySpecifiedMeter.AvailableAccessories.Tables(0).Rows(CInt(dgAvailableAccessories.CurrentRowIndex)).Item("description"))
+        CStr(cCurrentlySpecifiedMeter.AvailableAccessories.Tables(0).Rows(dgAvailableAccessories.CurrentRowIndex).Item("description"))
         dsSelectedAccessories.Tables(0).Rows.Add(drNewAccessoryRow)
         ' AcceptChanges after Add leaves the row Unchanged. After a Delete it physically removes
         ' the row, so Rows.Count and later row indexes no longer see it.
@@ -228,7 +228,7 @@ Partial Public Class frmSpecifyMeter
 
         ' The grid's CurrentRowIndex is used directly as an index into Tables(0), so the grid row
         ' order must match the table row order.
-        dsAvailableAccessories.Tables(0).Rows(CInt(dgAvailableAccessories.CurrentRowIndex)).Delete()
+        dsAvailableAccessories.Tables(0).Rows(dgAvailableAccessories.CurrentRowIndex).Delete()
         dsAvailableAccessories.AcceptChanges()
 
         ' The meter keeps copies, while the grids bind to the form's own datasets. Later edits
@@ -255,9 +255,9 @@ Partial Public Class frmSpecifyMeter
         If dgSelectedAccessories.CurrentRowIndex >= 0 And dsSelectedAccessories.Tables(0).Rows.Count > 0 Then
             ' Qty is stored as a string and converted here when read, and it is written back as a
             ' string.
-            iSelectedQty = dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("qty")
+            iSelectedQty = dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("qty")
             iSelectedQty = iSelectedQty + 1
-            dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("qty") = CStr(iSelectedQty)
+            dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("qty") = CStr(iSelectedQty)
             iSelectedRow = dgSelectedAccessories.CurrentRowIndex
 
             cCurrentlySpecifiedMeter.SelectedAccessories = dsSelectedAccessories.Copy
@@ -287,7 +287,7 @@ Partial Public Class frmSpecifyMeter
             ' The quantity never drops below 1. Removing an accessory is left to the Remove
             ' buttons.
             If iSelectedQty > 1 Then iSelectedQty = iSelectedQty - 1
-            dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("qty") = CStr(iSelectedQty)
+            dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("qty") = CStr(iSelectedQty)
             iSelectedRow = dgSelectedAccessories.CurrentRowIndex
 
             cCurrentlySpecifiedMeter.SelectedAccessories = dsSelectedAccessories.Copy
@@ -317,14 +317,14 @@ Partial Public Class frmSpecifyMeter
         ' Only the order code and description go back to the available list, so the quantity is
         ' dropped. The row is appended at the end, not restored to its former place.
         drNewAccessoryRow = dsAvailableAccessories.Tables(0).NewRow
-        drNewAccessoryRow.Item("ordercode") = CStr(dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("ordercode"))
-        drNewAccessoryRow.Item("description") = CStr(dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("description"))
+        drNewAccessoryRow.Item("ordercode") = CStr(dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("ordercode"))
+        drNewAccessoryRow.Item("description") = CStr(dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("description"))
         dsAvailableAccessories.Tables(0).Rows.Add(drNewAccessoryRow)
         dsAvailableAccessories.AcceptChanges()
 
         ' This deletes the same grid-indexed row that was copied above, and AcceptChanges then
         ' removes it from Rows.
-        dsSelectedAccessories.Tables(0).Rows.Item(CInt(dgSelectedAccessories.CurrentRowIndex)).Delete()
+        dsSelectedAccessories.Tables(0).Rows.Item(dgSelectedAccessories.CurrentRowIndex).Delete()
         dsSelectedAccessories.AcceptChanges()
 
         cCurrentlySpecifiedMeter.SelectedAccessories = dsSelectedAccessories.Copy
@@ -356,12 +356,12 @@ Partial Public Class frmSpecifyMeter
             ' would not end. On an empty selection the loop is skipped but the copies and change
             ' flags below still apply.
             dgSelectedAccessories.CurrentRowIndex = 0
-            drNewAccessoryRow.Item("ordercode") = CStr(dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("ordercode"))
-            drNewAccessoryRow.Item("description") = CStr(dsSelectedAccessories.Tables(0).Rows(CInt(dgSelectedAccessories.CurrentRowIndex)).Item("description"))
+            drNewAccessoryRow.Item("ordercode") = CStr(dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("ordercode"))
+            drNewAccessoryRow.Item("description") = CStr(dsSelectedAccessories.Tables(0).Rows(dgSelectedAccessories.CurrentRowIndex).Item("description"))
             dsAvailableAccessories.Tables(0).Rows.Add(drNewAccessoryRow)
             dsAvailableAccessories.AcceptChanges()
 
-            dsSelectedAccessories.Tables(0).Rows.Item(CInt(dgSelectedAccessories.CurrentRowIndex)).Delete()
+            dsSelectedAccessories.Tables(0).Rows.Item(dgSelectedAccessories.CurrentRowIndex).Delete()
             dsSelectedAccessories.AcceptChanges()
             drNewAccessoryRow = Nothing
         End While
@@ -400,7 +400,7 @@ Partial Public Class frmSpecifyMeter
 
     Public Sub CopySelectedMeterData(ByRef cSelectedMeter As clsSizedMeters)
         ' MODEL_M22 gives parent number "DVH", and every other type gives "DVE".
-        If cSelectedMeter.MeterType.ToString = "MODEL_M22" Then
+        If cSelectedMeter.MeterType = "MODEL_M22" Then
             cCurrentlySpecifiedMeter.ParentNumber = "DVH"
             cCurrentlySpecifiedMeter.MeterSizeName = cSelectedMeter.cMeterM22.MeterSizeName
             cCurrentlySpecifiedMeter.InsideDiameter = cSelectedMeter.cMeterM22.MeterInsideDiameter

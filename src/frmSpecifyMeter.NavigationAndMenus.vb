@@ -17,29 +17,29 @@ Partial Public Class frmSpecifyMeter
 
         If cSpecMeter.ParentNumber = "DVH" Then
             txtM22ParentModelNumber.Clear()
-            txtM22TagNumber.Text = cSpecMeter.TagNumber.ToString
+            txtM22TagNumber.Text = cSpecMeter.TagNumber
             cbDoNotPrintMeter.Checked = cSpecMeter.PrintInfo
 
             'Set process fluid
-            cboM22ProcessFluid.Text = GetComboData(dsDataSetM22Features, "ProcessFluid", cSpecMeter.ProcessFluid.ToString)
+            cboM22ProcessFluid.Text = GetComboData(dsDataSetM22Features, "ProcessFluid", cSpecMeter.ProcessFluid)
             ' Only the first two characters of ProbeLength_MeterSize are used as the size order
             ' code.
-            cboM22Size.Text = GetComboData(dsDataSetM22Features, "Size", Mid(cSpecMeter.ProbeLength_MeterSize.ToString, 1, 2))
-            cboM22Material.Text = GetComboData(dsDataSetM22Features, "Material", cSpecMeter.MeterMaterial.ToString)
-            cboM22Flange.Text = GetComboData(dsDataSetM22Features, "Flange", cSpecMeter.ProcessConnection_Flange.ToString)
+            cboM22Size.Text = GetComboData(dsDataSetM22Features, "Size", Mid(cSpecMeter.ProbeLength_MeterSize, 1, 2))
+            cboM22Material.Text = GetComboData(dsDataSetM22Features, "Material", cSpecMeter.MeterMaterial)
+            cboM22Flange.Text = GetComboData(dsDataSetM22Features, "Flange", cSpecMeter.ProcessConnection_Flange)
             ' The mounting combo is set only when the code starts with "L" or "2". Otherwise the
             ' combo keeps whatever text it already had.
-            If Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "L" And _
-                Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "2" Then
+            If Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "L" And _
+                Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "2" Then
 
             Else
-                cboM22ElectronicsMounting.Text = GetComboData(dsDataSetM22Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting.ToString)
+                cboM22ElectronicsMounting.Text = GetComboData(dsDataSetM22Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting)
             End If
 
-            cboM22InputPower.Text = GetComboData(dsDataSetM22Features, "InputPower", cSpecMeter.InputPower.ToString)
-            cboM22OutputSignal.Text = GetComboData(dsDataSetM22Features, "OutputSignal", cSpecMeter.OutputSignal.ToString)
-            cboM22ProcessTemperature.Text = GetComboData(dsDataSetM22Features, "ProcessTemperature", cSpecMeter.ProcessTemperature.ToString)
-            cboM22PressureTransducer.Text = GetComboData(dsDataSetM22Features, "PressureTransducer", cSpecMeter.PressureTransducer.ToString)
+            cboM22InputPower.Text = GetComboData(dsDataSetM22Features, "InputPower", cSpecMeter.InputPower)
+            cboM22OutputSignal.Text = GetComboData(dsDataSetM22Features, "OutputSignal", cSpecMeter.OutputSignal)
+            cboM22ProcessTemperature.Text = GetComboData(dsDataSetM22Features, "ProcessTemperature", cSpecMeter.ProcessTemperature)
+            cboM22PressureTransducer.Text = GetComboData(dsDataSetM22Features, "PressureTransducer", cSpecMeter.PressureTransducer)
 
             'Force reselect meter size in top part of form
             gbModelM22.Visible = True
@@ -49,7 +49,7 @@ Partial Public Class frmSpecifyMeter
             cSizedMeter = New clsSizedMeters("MODEL_M22")
             cSizedMeter.cMeterM22.MeterSizeName = cSpecMeter.MeterSizeName
             cSizedMeter.cMeterM22.MeterInsideDiameter = cSpecMeter.InsideDiameter
-            cSizedMeter.cMeterM22.MeterInsideDiameterUnit = cSpecMeter.InsidiameterUnit.ToString
+            cSizedMeter.cMeterM22.MeterInsideDiameterUnit = cSpecMeter.InsidiameterUnit
 
             ResizeMeter(cSizedMeter)
             cSizedMeter = Nothing
@@ -59,26 +59,26 @@ Partial Public Class frmSpecifyMeter
             txtM22ParentModelNumber.Text = "DVH"
         Else
             txtM23ParentModelNumber.Clear()
-            txtM23TagNumber.Text = cSpecMeter.TagNumber.ToString
+            txtM23TagNumber.Text = cSpecMeter.TagNumber
             cbDoNotPrintMeter.Checked = cSpecMeter.PrintInfo
 
             'Set process fluid
-            cboM23ProcessFluid.Text = GetComboData(dsDataSetM23Features, "ProcessFluid", cSpecMeter.ProcessFluid.ToString)
-            cboM23ProbeLength.Text = GetComboData(dsDataSetM23Features, "ProbeLength", cSpecMeter.ProbeLength_MeterSize.ToString)
+            cboM23ProcessFluid.Text = GetComboData(dsDataSetM23Features, "ProcessFluid", cSpecMeter.ProcessFluid)
+            cboM23ProbeLength.Text = GetComboData(dsDataSetM23Features, "ProbeLength", cSpecMeter.ProbeLength_MeterSize)
 
-            If Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "L" And _
-                           Strings.Left(cSpecMeter.ElectronicsMounting.ToString, 1) <> "2" Then
+            If Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "L" And _
+                           Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "2" Then
 
             Else
-                cboM23ElectronicsMounting.Text = GetComboData(dsDataSetM23Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting.ToString)
+                cboM23ElectronicsMounting.Text = GetComboData(dsDataSetM23Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting)
             End If
 
-            cboM23DisplayOption.Text = GetComboData(dsDataSetM23Features, "DisplayOption", cSpecMeter.DisplayOptions.ToString)
-            cboM23InputPower.Text = GetComboData(dsDataSetM23Features, "InputPower", cSpecMeter.InputPower.ToString)
-            cboM23OutputSignal.Text = GetComboData(dsDataSetM23Features, "OutputSignal", cSpecMeter.OutputSignal.ToString)
-            cboM23ProcessTemperature.Text = GetComboData(dsDataSetM23Features, "ProcessTemperature", cSpecMeter.ProcessTemperature.ToString)
-            cboM23PressureTransducer.Text = GetComboData(dsDataSetM23Features, "PressureTransducer", cSpecMeter.PressureTransducer.ToString)
-            cboM23ProcessConnection.Text = GetComboData(dsDataSetM23Features, "ProcessConnection", cSpecMeter.ProcessConnection_Flange.ToString)
+            cboM23DisplayOption.Text = GetComboData(dsDataSetM23Features, "DisplayOption", cSpecMeter.DisplayOptions)
+            cboM23InputPower.Text = GetComboData(dsDataSetM23Features, "InputPower", cSpecMeter.InputPower)
+            cboM23OutputSignal.Text = GetComboData(dsDataSetM23Features, "OutputSignal", cSpecMeter.OutputSignal)
+            cboM23ProcessTemperature.Text = GetComboData(dsDataSetM23Features, "ProcessTemperature", cSpecMeter.ProcessTemperature)
+            cboM23PressureTransducer.Text = GetComboData(dsDataSetM23Features, "PressureTransducer", cSpecMeter.PressureTransducer)
+            cboM23ProcessConnection.Text = GetComboData(dsDataSetM23Features, "ProcessConnection", cSpecMeter.ProcessConnection_Flange)
 
             'Force reselect meter size in top part of form
             gbModelM22.Visible = False
@@ -86,7 +86,7 @@ Partial Public Class frmSpecifyMeter
             cSizedMeterM23 = New clsSizedMeters("MODEL_M23")
             cSizedMeterM23.cMeterM23.MeterSizeName = cSpecMeter.MeterSizeName
             cSizedMeterM23.cMeterM23.MeterInsideDiameter = cSpecMeter.InsideDiameter
-            cSizedMeterM23.cMeterM23.MeterInsideDiameterUnit = cSpecMeter.InsidiameterUnit.ToString
+            cSizedMeterM23.cMeterM23.MeterInsideDiameterUnit = cSpecMeter.InsidiameterUnit
             ResizeMeter(cSizedMeterM23)
             cSizedMeterM23 = Nothing
             cboM23ParentModelNumber.Text = cboM23ParentModelNumber.Items.Item(1)
@@ -101,11 +101,11 @@ Partial Public Class frmSpecifyMeter
         dgAvailableAccessories.DataSource = cSpecMeter.AvailableAccessories.Tables("Accessories")
         dsAvailableAccessories = cSpecMeter.AvailableAccessories
         'get the specified meter warnings
-        txtSpecifiedMeterWarnings.Text = cSpecMeter.SpecifiedMeterWarnings.ToString
+        txtSpecifiedMeterWarnings.Text = cSpecMeter.SpecifiedMeterWarnings
         'get the serial number
-        txtSerialNumber.Text = cSpecMeter.SerialNumber.ToString
+        txtSerialNumber.Text = cSpecMeter.SerialNumber
         'get the special notes
-        txtSpecialNotes.Text = cSpecMeter.SpecialNotes.ToString
+        txtSpecialNotes.Text = cSpecMeter.SpecialNotes
         'get the model code
         UpdateModelCode()
     End Sub
@@ -599,7 +599,7 @@ Partial Public Class frmSpecifyMeter
         SaveFileDialog1.Filter = "Sizing Files (*.vta)|*.vta"
         ' Cancelling the dialog writes nothing.
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            StoreApplicationData(SaveFileDialog1.FileName.ToString)
+            StoreApplicationData(SaveFileDialog1.FileName)
         End If
 
     End Sub
@@ -649,16 +649,16 @@ Partial Public Class frmSpecifyMeter
             Try
                 ' CDbl parses with the current culture, so the decimal separator follows regional
                 ' settings.
-                dblCableLength = CDbl(txtM23ElectronicsMounting.Text.ToString)
+                dblCableLength = CDbl(txtM23ElectronicsMounting.Text)
                 ' Lengths above 17.0 are clamped, not rejected. For example, 20 becomes 17.0 in
                 ' the length display format, and the clamped text is what gets stored.
                 If dblCableLength > 17.0# Then
-                    txtM23ElectronicsMounting.Text = Format(17.0#, cDefaults.LengthDisplayDigitsFormat.ToString)
+                    txtM23ElectronicsMounting.Text = Format(17.0#, cDefaults.LengthDisplayDigitsFormat)
                     MsgBox("The remote cable length cannot be above 17.0 meters." & Chr(Keys.Return) _
                            & "The value has been placed at the maximum of 17.0 meters.", _
                     MsgBoxStyle.Critical, "Cable Length Error")
                 End If
-                cCurrentlySpecifiedMeter.ElectronicsMounting = txtM23ElectronicsMounting.Text.ToString
+                cCurrentlySpecifiedMeter.ElectronicsMounting = txtM23ElectronicsMounting.Text
                 bApplicationChangesMade = True
                 btnDatabaseStore.Enabled = True
                 ToolBar1.Buttons.Item(6).Enabled = True
@@ -668,8 +668,8 @@ Partial Public Class frmSpecifyMeter
             Catch
                 ' Text that fails to parse but starts with "R" or "3" is left as typed, without
                 ' being stored to the meter. Any other unparsable text is cleared.
-                If Strings.Left(txtM23ElectronicsMounting.Text.ToString, 1) = "R" Or _
-                           Strings.Left(txtM23ElectronicsMounting.Text.ToString, 1) = "3" Then
+                If Strings.Left(txtM23ElectronicsMounting.Text, 1) = "R" Or _
+                           Strings.Left(txtM23ElectronicsMounting.Text, 1) = "3" Then
                 Else
                     MsgBox("Value entered was not in the correct format." & Chr(Keys.Return) _
                            & "Check the format.", _
@@ -695,7 +695,7 @@ Partial Public Class frmSpecifyMeter
     Private Sub txtM22ElectronicsMountingM22_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtM22ElectronicsMountingM22.Enter
         ' Any text other than exactly "L" or "2" is cleared on entry before prompting for a cable
         ' length.
-        If txtM22ElectronicsMountingM22.Text.ToString <> "L" And txtM22ElectronicsMountingM22.Text.ToString <> "2" Then
+        If txtM22ElectronicsMountingM22.Text <> "L" And txtM22ElectronicsMountingM22.Text <> "2" Then
             txtM22ElectronicsMountingM22.Clear()
             MsgBox("Enter the remote cable length in meters.", MsgBoxStyle.Information, _
                     "Remote Cable Length")

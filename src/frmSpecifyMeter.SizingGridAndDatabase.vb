@@ -45,27 +45,27 @@ Partial Public Class frmSpecifyMeter
 			myDataView.Sort = "abbrv ASC"
 			iIndex = myDataView.Find(cApplication.cProcessCondMin.FlowRateUnit)
 			If iIndex = -1 Then
-				minFlowRow(1) = Format(.MeterMinimumFlow, cDefaults.VolumeDisplayDigitsFormat.ToString) & " " & .MeterMinimumFlowUnit
+				minFlowRow(1) = Format(.MeterMinimumFlow, cDefaults.VolumeDisplayDigitsFormat) & " " & .MeterMinimumFlowUnit
 			Else
-				minFlowRow(1) = Format(.MeterMinimumFlow, cDefaults.MassDisplayDigitsFormat.ToString) & " " & .MeterMinimumFlowUnit
+				minFlowRow(1) = Format(.MeterMinimumFlow, cDefaults.MassDisplayDigitsFormat) & " " & .MeterMinimumFlowUnit
 			End If
 
 			myDataView.Table = dsgDataSetUnits.Tables("mass")
 			myDataView.Sort = "abbrv ASC"
 			iIndex = myDataView.Find(cApplication.cProcessCondMin.FlowRateUnit)
 			If iIndex = -1 Then
-				maxFlowRow(1) = Format(.MeterMaximumFlow, cDefaults.VolumeDisplayDigitsFormat.ToString) & " " & .MeterMaximumFlowUnit
+				maxFlowRow(1) = Format(.MeterMaximumFlow, cDefaults.VolumeDisplayDigitsFormat) & " " & .MeterMaximumFlowUnit
 			Else
-				maxFlowRow(1) = Format(.MeterMaximumFlow, cDefaults.MassDisplayDigitsFormat.ToString) & " " & .MeterMaximumFlowUnit
+				maxFlowRow(1) = Format(.MeterMaximumFlow, cDefaults.MassDisplayDigitsFormat) & " " & .MeterMaximumFlowUnit
 			End If
 
 
-			pressureDropRow(1) = Format(.PressureDrop, cDefaults.PressureDisplayDigitsFormat.ToString) & " " & .PressureDropUnits
-			minReynoldsRow(1) = Format(.MinimumReynolds, cDefaults.UnitlessDisplayDigitsFormat.ToString)
-			maxReynoldsRow(1) = Format(.MaximumReynolds, cDefaults.UnitlessDisplayDigitsFormat.ToString)
-			minVelRow(1) = Format(.MinimumVelocity, cDefaults.VelocityDisplayDigitsFormat.ToString) & " " & .MinimumVelocityUnit
-			nomVelRow(1) = Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat.ToString) & " " & .NominalVelocityUnit
-			maxVelRow(1) = Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat.ToString) & " " & .MaximumVelocityUnit
+			pressureDropRow(1) = Format(.PressureDrop, cDefaults.PressureDisplayDigitsFormat) & " " & .PressureDropUnits
+			minReynoldsRow(1) = Format(.MinimumReynolds, cDefaults.UnitlessDisplayDigitsFormat)
+			maxReynoldsRow(1) = Format(.MaximumReynolds, cDefaults.UnitlessDisplayDigitsFormat)
+			minVelRow(1) = Format(.MinimumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MinimumVelocityUnit
+			nomVelRow(1) = Format(.NominalVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .NominalVelocityUnit
+			maxVelRow(1) = Format(.MaximumVelocity, cDefaults.VelocityDisplayDigitsFormat) & " " & .MaximumVelocityUnit
 
 			sizeRow(2) = "Warnings                                                              "
 			minFlowRow(2) = .MinFlowWarning
@@ -218,7 +218,7 @@ Partial Public Class frmSpecifyMeter
         iconFilePath = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Icons", "SpecifyMeter.ico")
         Icon = New System.Drawing.Icon(iconFilePath)
         iconFilePath = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Icons", "MeterSmall.ico")
-        mpsIcon = New Bitmap(iconFilePath.ToString)
+        mpsIcon = New Bitmap(iconFilePath)
         ' RemoveAt(20) needs at least 21 images or it throws. Add appends, so the meter icon ends
         ' up at the last index, not at index 20.
         ImageList1.Images.RemoveAt(20)
@@ -296,7 +296,7 @@ Partial Public Class frmSpecifyMeter
         Try
             ' The serial number is pushed to the current meter when the box loses focus, not while
             ' typing.
-            cCurrentlySpecifiedMeter.SerialNumber = txtSerialNumber.Text.ToString
+            cCurrentlySpecifiedMeter.SerialNumber = txtSerialNumber.Text
             'remove the cut-copy-paste from toolber
             ToolBar1.Buttons(11).Enabled = False
             ToolBar1.Buttons(12).Enabled = False
@@ -406,10 +406,10 @@ Partial Public Class frmSpecifyMeter
         Dim fmDataBaseOpen As frmDataBaseOpen
         Dim iCustIndex As Integer
 
-        If cApplication.ApplicationName.ToString = "" Then
+        If cApplication.ApplicationName = "" Then
             ' InputBox returns "" on Cancel, so cancelling here aborts the save.
             cApplication.ApplicationName = InputBox("Please Enter An Application Name", "Application Name")
-            If cApplication.ApplicationName.ToString = "" Then
+            If cApplication.ApplicationName = "" Then
                 MsgBox("Cannot save application data without an Application Name", MsgBoxStyle.Critical, "Input Error")
                 Exit Sub
             End If
@@ -446,11 +446,11 @@ Partial Public Class frmSpecifyMeter
         UpdateProcessParametersPressure(OleDbConNewAppUpdate, OleDbDaProcessParams)
 
         ' Only these three fluid types have extra parameter tables to save.
-        If cApplication.ApplicationFluidType.ToString() = "Other Gas" Then
+        If cApplication.ApplicationFluidType = "Other Gas" Then
             UpdateOtherGasParameters(OleDbConNewAppUpdate, OleDbDaOtherGas)
-        ElseIf cApplication.ApplicationFluidType.ToString = "Other Liquid" Then
+        ElseIf cApplication.ApplicationFluidType = "Other Liquid" Then
             UpdateOtherLiquidParameters(OleDbConNewAppUpdate, OleDbDaOtherLiquids)
-        ElseIf cApplication.ApplicationFluidType.ToString() = "Liquified Gas" Then
+        ElseIf cApplication.ApplicationFluidType = "Liquified Gas" Then
             UpdateLiquifiedGasParameters(OleDbConNewAppUpdate, OleDbDaLiquifiedGas)
         End If
 

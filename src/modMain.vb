@@ -31,13 +31,13 @@ Module modMain
             Dim i As Integer
             Dim iLength As Integer
             ' user specified a document to open at startup
-            stmpName = Environment.CommandLine.ToString
+            stmpName = Environment.CommandLine
             iLength = Len(stmpName)
             i = InStr(stmpName, ".exe", CompareMethod.Text)
             ' Keeps all that follows ".exe", less the spaces and quotes around the file name.
             stmpName = Mid(stmpName, i + 4, iLength)
             stmpName = stmpName.Trim(""""c, " "c)
-            LoadApplicationData(stmpName.ToString)
+            LoadApplicationData(stmpName)
             myform.UpdateFormWithApp()
             myform.UpdateCalculatedData()
             bApplicationChangesMade = False
@@ -54,10 +54,10 @@ Module modMain
 
         If CustomerAction = 0 Then
             myCustomer = New frmCustomer("0")
-        ElseIf cCustomer.CustomerIndex.ToString = "" Or CustomerAction = -1 Then
+        ElseIf cCustomer.CustomerIndex = "" Or CustomerAction = -1 Then
             myCustomer = New frmCustomer("")
         Else
-            myCustomer = New frmCustomer(cCustomer.CustomerIndex.ToString)
+            myCustomer = New frmCustomer(cCustomer.CustomerIndex)
         End If
         ' Action 0 opens with index "0" and advances with nextCustomer; -1 or an empty index opens
         ' with "".
