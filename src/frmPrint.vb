@@ -64,7 +64,7 @@ Public Class frmPrint
     ''' screen's ResizeMeter does, so in the current display units), warnings, serial number and notes.
     ''' </summary>
     Private Sub AddMeter(ByVal cMeter As clsSpecifiedMeter)
-        Dim cSized As New clsSizedMeters(If(cMeter.ParentNumber = "DVH", "MODEL_M22", "MODEL_M23"))
+        Dim cSized As New clsSizedMeters(If(cMeter.ParentNumber = InlineModel, "MODEL_M22", "MODEL_M23"))
         Dim cModel As clsModelM22 = If(cSized.cMeterM22, cSized.cMeterM23)
         Dim sFlowFormat As String = cDefaults.VolumeDisplayDigitsFormat
 
@@ -99,7 +99,7 @@ Public Class frmPrint
     ''' </summary>
     Private Function ModelCode(ByVal cMeter As clsSpecifiedMeter) As String
         With cMeter
-            If .ParentNumber = "DVH" Then
+            If .ParentNumber = InlineModel Then
                 Return .ParentNumber & "-" & .ProcessFluid & .ProbeLength_MeterSize & .ProcessConnection_Flange & _
                     If(Trim(.ConnectionMaterial) = "st.st. 1.4404 / 316 L", "S", "X") & _
                     .ElectronicsMounting & .InputPower & .OutputSignal & .ProcessTemperature & .PressureTransducer

@@ -1,6 +1,4 @@
 Imports System.Data.OleDb
-Imports VortexSizer.clsUtilities
-Imports VortexSizer.clsDimensionArray
 
 Partial Public Class frmSpecifyMeter
     Inherits System.Windows.Forms.Form
