@@ -336,12 +336,12 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Private Sub btnDatabaseLoad_Click(sender As System.Object, e As System.EventArgs) Handles btnDatabaseLoad.Click
-        Dim toOpen As MsgBoxResult
+        Dim result As MsgBoxResult
         If bApplicationChangesMade = True Then
-            toOpen = MsgBox("The application has changes." & vbCr & "Save these changes to the database?", MsgBoxStyle.YesNo, "Save Changes")
+            result = MsgBox("The application has changes." & vbCr & "Save these changes to the database?", MsgBoxStyle.YesNo, "Save Changes")
             ' Answering No discards the unsaved changes, because the load below replaces the
             ' application.
-            If toOpen = MsgBoxResult.Yes Then StoreToDatabase()
+            If result = MsgBoxResult.Yes Then StoreToDatabase()
         End If
         If LoadApplicationFromDatabase() = True Then
             'empty the current specified meters
@@ -402,7 +402,7 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Private Sub StoreToDatabase()
-        Dim toOpen As MsgBoxResult
+        Dim result As MsgBoxResult
         Dim fmDataBaseOpen As frmDataBaseOpen
         Dim iCustIndex As Integer
 
@@ -417,8 +417,8 @@ Partial Public Class frmSpecifyMeter
 
         ' Associating a customer is optional; the save continues whichever way the user answers.
         If cCustomer.CustomerIndex = "" Then
-            toOpen = MsgBox("A customer is not associatied with this application." & vbCr & "Associate a customer?", MsgBoxStyle.YesNo, "Associate a customer")
-            If toOpen = MsgBoxResult.Yes Then
+            result = MsgBox("A customer is not associatied with this application." & vbCr & "Associate a customer?", MsgBoxStyle.YesNo, "Associate a customer")
+            If result = MsgBoxResult.Yes Then
                 fmDataBaseOpen = New frmDataBaseOpen
                 fmDataBaseOpen.DataGrid1.DataSource = fmDataBaseOpen.dsDataSetCustomer.Customer
                 fmDataBaseOpen.ShowDialog()
