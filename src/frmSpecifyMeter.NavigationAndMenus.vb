@@ -395,7 +395,6 @@ Partial Public Class frmSpecifyMeter
         mnuStoreToDatabase.Enabled = True
     End Sub
 
-    ' Added 8298
     Private Sub btnPrintSizing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintSizing.Click
         PrintSizingData()
     End Sub
@@ -444,8 +443,8 @@ Partial Public Class frmSpecifyMeter
 
         Try
             frmPrintSizingData.PrintCustomerData(colSpecifiedMeters)
-            frmPrintSizingData.PrintDialog1.AllowPrintToFile = True ' Added 8298
-            frmPrintSizingData.PrintDialog1.AllowSomePages = True ' Added 8403
+            frmPrintSizingData.PrintDialog1.AllowPrintToFile = True
+            frmPrintSizingData.PrintDialog1.AllowSomePages = True
             objResult = frmPrintSizingData.PrintDialog1.ShowDialog()
             If objResult = Windows.Forms.DialogResult.OK Then
                 frmPrintSizingData.docApplication.Print()
@@ -484,7 +483,6 @@ Partial Public Class frmSpecifyMeter
         bApplicationChangesMade = False
         btnDatabaseStore.Enabled = False
         ToolBar1.Buttons.Item(6).Enabled = False
-        'Added 8289
         mnuStoreToDatabase.Enabled = False
     End Sub
     ''' <summary>

@@ -7,7 +7,6 @@ Partial Public Class frmSpecifyMeter
 	'Fills selectedMeter datagrid with sized meters data
 	Public Sub FillSelectedMeterDataGrid(ByRef dgvSelectedMeter As DataGridView, ByRef cMeter As clsSizedMeters)
 		' this highlights the data within the grid seperating permenent from current data
-		'*MODIFIED*08/18/2011
 		Dim myDataView As New DataView
 		' Control back color marks the fixed header rows apart from the computed data.
 		Dim gridCellStyle As New DataGridViewCellStyle
@@ -105,7 +104,6 @@ Partial Public Class frmSpecifyMeter
 	'****************************************************************************************************
     Private Function CollectSpecifiedMeterData(ByRef cSpecifiedMeter As clsSpecifiedMeter) As Boolean
         'collects all of the Specified Meter information
-        '*MODIFIED*08/22/2011
         Dim bCollected As Boolean = False
         Dim bDataMissing As Boolean
 
@@ -184,9 +182,7 @@ Partial Public Class frmSpecifyMeter
     End Function
 
     Private Sub frmSpecifyMeter_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        '*MODIFIED*08/17/2011
         StatusBar1.Panels(0).Text = iMeterIndex & " of " & colSpecifiedMeters.Count
-        '*ADDED*08/17/2011
         If colSpecifiedMeters.Count < 2 Then
             ' With fewer than two meters there is nothing to step to in either direction.
             btnPrevious.Enabled = False
@@ -480,7 +476,6 @@ Partial Public Class frmSpecifyMeter
         Dim iRevCounter As Integer
         '   Previous specified meter record
         ' where IndexNumber = iMeterIndex
-        '--*MODIFIED*05/30/2011
         iMeterIndex -= 1
         iRevCounter = 1
         ' The index is clamped to 1, so Previous is disabled at the first meter.
