@@ -14,7 +14,6 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Public Sub SetupMeterAccessories(ByVal MeterType As String)
-
         ' Only "MODEL_M22" gets the in-line list; any other type, including an empty string, gets
         ' the insertion list.
         If MeterType = "MODEL_M22" Then
@@ -29,7 +28,6 @@ Partial Public Class frmSpecifyMeter
     End Sub
 
     Public Sub LoadMeterAccessories(ByVal MeterType As String)
-
         ' Unlike SetupMeterAccessories, "DVH" also gets the in-line list here, and neither the
         ' grid nor the specified meter is updated.
         If MeterType = "MODEL_M22" Or MeterType = "DVH" Then

@@ -407,7 +407,6 @@ Partial Public Class frmSpecifyMeter
         Dim frmPrintSizingData As New frmPrint
         Dim objResult As DialogResult
 
-
         frmPrintSizingData.PrintCustomerData(colSpecifiedMeters)
 
         objResult = frmPrintSizingData.PrintDialog1.ShowDialog()
