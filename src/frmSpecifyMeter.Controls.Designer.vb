@@ -42,8 +42,8 @@ Partial Class frmSpecifyMeter
     Friend WithEvents btnRemoveItem As System.Windows.Forms.Button
     Friend WithEvents btnDecrement As System.Windows.Forms.Button
     Friend WithEvents btnIncrement As System.Windows.Forms.Button
-    Friend WithEvents tbWarnings As System.Windows.Forms.TabPage
-    Friend WithEvents tbNotes As System.Windows.Forms.TabPage
+    Friend WithEvents tpWarnings As System.Windows.Forms.TabPage
+    Friend WithEvents tpNotes As System.Windows.Forms.TabPage
     Friend WithEvents txtSpecifiedMeterWarnings As System.Windows.Forms.TextBox
     Friend WithEvents OleDbDaInline As System.Data.OleDb.OleDbDataAdapter
     Friend WithEvents OleDbSelectCommand4 As System.Data.OleDb.OleDbCommand

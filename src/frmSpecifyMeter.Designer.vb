@@ -208,9 +208,9 @@ Partial Class frmSpecifyMeter
         Me.DataGridTextBoxColumn1 = New System.Windows.Forms.DataGridTextBoxColumn
         Me.DataGridTextBoxColumn2 = New System.Windows.Forms.DataGridTextBoxColumn
         Me.DataGridTextBoxColumn3 = New System.Windows.Forms.DataGridTextBoxColumn
-        Me.tbWarnings = New System.Windows.Forms.TabPage
+        Me.tpWarnings = New System.Windows.Forms.TabPage
         Me.txtSpecifiedMeterWarnings = New System.Windows.Forms.TextBox
-        Me.tbNotes = New System.Windows.Forms.TabPage
+        Me.tpNotes = New System.Windows.Forms.TabPage
         Me.gbNotes = New System.Windows.Forms.GroupBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.txtSerialNumber = New System.Windows.Forms.TextBox
@@ -226,7 +226,7 @@ Partial Class frmSpecifyMeter
         Me.btnPrintSizing = New System.Windows.Forms.Button
         Me.btnClose = New System.Windows.Forms.Button
         Me.StatusBar1 = New System.Windows.Forms.StatusBar
-        Me.sbpWarnings = New System.Windows.Forms.StatusBarPanel
+        Me.sbpMeterPosition = New System.Windows.Forms.StatusBarPanel
         Me.sbpDate = New System.Windows.Forms.StatusBarPanel
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog
         Me.OleDbConMeters = New System.Data.OleDb.OleDbConnection(sMetersConnectionString)
@@ -256,10 +256,10 @@ Partial Class frmSpecifyMeter
         CType(Me.dgAvailableAccessories, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox4.SuspendLayout()
         CType(Me.dgSelectedAccessories, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.tbWarnings.SuspendLayout()
-        Me.tbNotes.SuspendLayout()
+        Me.tpWarnings.SuspendLayout()
+        Me.tpNotes.SuspendLayout()
         Me.gbNotes.SuspendLayout()
-        CType(Me.sbpWarnings, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.sbpMeterPosition, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.sbpDate, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -398,8 +398,8 @@ Partial Class frmSpecifyMeter
         Me.TabControl1.Controls.Add(Me.tpSizing)
         Me.TabControl1.Controls.Add(Me.tpModelCode)
         Me.TabControl1.Controls.Add(Me.tpAccessories)
-        Me.TabControl1.Controls.Add(Me.tbWarnings)
-        Me.TabControl1.Controls.Add(Me.tbNotes)
+        Me.TabControl1.Controls.Add(Me.tpWarnings)
+        Me.TabControl1.Controls.Add(Me.tpNotes)
         Me.TabControl1.Location = New System.Drawing.Point(8, 72)
         Me.TabControl1.Name = "TabControl1"
         Me.TabControl1.SelectedIndex = 0
@@ -871,22 +871,22 @@ Partial Class frmSpecifyMeter
         Me.DataGridTextBoxColumn3.MappingName = "Description"
         Me.DataGridTextBoxColumn3.Width = 200
         '
-        'tbWarnings
+        'tpWarnings
         '
-        Me.tbWarnings.Controls.Add(Me.txtSpecifiedMeterWarnings)
-        Me.tbWarnings.Name = "tbWarnings"
-        Me.tbWarnings.Text = "Warnings"
+        Me.tpWarnings.Controls.Add(Me.txtSpecifiedMeterWarnings)
+        Me.tpWarnings.Name = "tpWarnings"
+        Me.tpWarnings.Text = "Warnings"
         Me.txtSpecifiedMeterWarnings.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtSpecifiedMeterWarnings.Multiline = True
         Me.txtSpecifiedMeterWarnings.Name = "txtSpecifiedMeterWarnings"
         Me.txtSpecifiedMeterWarnings.ReadOnly = True
         Me.txtSpecifiedMeterWarnings.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         '
-        'tbNotes
+        'tpNotes
         '
-        Me.tbNotes.Controls.Add(Me.gbNotes)
-        Me.tbNotes.Name = "tbNotes"
-        Me.tbNotes.Text = "Notes"
+        Me.tpNotes.Controls.Add(Me.gbNotes)
+        Me.tpNotes.Name = "tpNotes"
+        Me.tpNotes.Text = "Notes"
         Me.gbNotes.Controls.Add(Me.Label1)
         Me.gbNotes.Controls.Add(Me.txtSerialNumber)
         Me.gbNotes.Controls.Add(Me.Label2)
@@ -956,11 +956,11 @@ Partial Class frmSpecifyMeter
         '
         Me.StatusBar1.Location = New System.Drawing.Point(0, 538)
         Me.StatusBar1.Name = "StatusBar1"
-        Me.StatusBar1.Panels.AddRange(New System.Windows.Forms.StatusBarPanel() {Me.sbpWarnings, Me.sbpDate})
+        Me.StatusBar1.Panels.AddRange(New System.Windows.Forms.StatusBarPanel() {Me.sbpMeterPosition, Me.sbpDate})
         Me.StatusBar1.ShowPanels = True
         Me.StatusBar1.Size = New System.Drawing.Size(800, 22)
-        Me.sbpWarnings.AutoSize = System.Windows.Forms.StatusBarPanelAutoSize.Spring
-        Me.sbpWarnings.Name = "sbpWarnings"
+        Me.sbpMeterPosition.AutoSize = System.Windows.Forms.StatusBarPanelAutoSize.Spring
+        Me.sbpMeterPosition.Name = "sbpMeterPosition"
         Me.sbpDate.AutoSize = System.Windows.Forms.StatusBarPanelAutoSize.Contents
         Me.sbpDate.Name = "sbpDate"
         Me.sbpDate.Text = Today.ToShortDateString
@@ -1001,12 +1001,12 @@ Partial Class frmSpecifyMeter
         CType(Me.dgAvailableAccessories, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupBox4.ResumeLayout(False)
         CType(Me.dgSelectedAccessories, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.tbWarnings.ResumeLayout(False)
-        Me.tbWarnings.PerformLayout()
-        Me.tbNotes.ResumeLayout(False)
+        Me.tpWarnings.ResumeLayout(False)
+        Me.tpWarnings.PerformLayout()
+        Me.tpNotes.ResumeLayout(False)
         Me.gbNotes.ResumeLayout(False)
         Me.gbNotes.PerformLayout()
-        CType(Me.sbpWarnings, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.sbpMeterPosition, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.sbpDate, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()

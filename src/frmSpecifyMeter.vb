@@ -102,7 +102,7 @@ Partial Public Class frmSpecifyMeter
     ''' Panels are drawn only while StatusBar1.ShowPanels is True. Otherwise the bar shows its own
     ''' Text instead of these panels.
     ''' </summary>
-    Friend WithEvents sbpWarnings As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents sbpMeterPosition As System.Windows.Forms.StatusBarPanel
     Friend WithEvents sbpDate As System.Windows.Forms.StatusBarPanel
     Friend WithEvents btnPrevious As System.Windows.Forms.Button
     Friend WithEvents btnNext As System.Windows.Forms.Button

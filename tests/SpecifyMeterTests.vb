@@ -176,7 +176,7 @@ Public Class SpecifyMeterTests
     <Fact>
     Public Sub NotesAreKeptAndCutCopyPasteActOnThem()
         Using f = OpenSpecifyMeter("MODEL_M22")
-            f.TabControl1.SelectedTab = f.tbNotes
+            f.TabControl1.SelectedTab = f.tpNotes
             Application.DoEvents()
             f.txtSerialNumber.Focus()
             Application.DoEvents()
