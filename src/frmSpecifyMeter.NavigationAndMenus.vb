@@ -27,11 +27,12 @@ Partial Public Class frmSpecifyMeter
             cboM22Size.Text = GetComboData(dsDataSetM22Features, "Size", Mid(cSpecMeter.ProbeLength_MeterSize, 1, 2))
             cboM22Material.Text = GetComboData(dsDataSetM22Features, "Material", cSpecMeter.MeterMaterial)
             cboM22Flange.Text = GetComboData(dsDataSetM22Features, "Flange", cSpecMeter.ProcessConnection_Flange)
-            ' The mounting combo is set only when the code starts with "L" or "2". Otherwise the
-            ' combo keeps whatever text it already had.
+            ' A remote code such as "R(12)" selects the entry of its first letter and is shown
+            ' whole in the code box, so the meter keeps its cable length.
             If Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "L" And _
                 Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "2" Then
-
+                cboM22ElectronicsMounting.Text = GetComboData(dsDataSetM22Features, "ElectronicsMounting", Strings.Left(cSpecMeter.ElectronicsMounting, 1))
+                txtM22ElectronicsMountingM22.Text = cSpecMeter.ElectronicsMounting
             Else
                 cboM22ElectronicsMounting.Text = GetComboData(dsDataSetM22Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting)
             End If
@@ -68,7 +69,7 @@ Partial Public Class frmSpecifyMeter
 
             If Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "L" And _
                            Strings.Left(cSpecMeter.ElectronicsMounting, 1) <> "2" Then
-
+                txtM23ElectronicsMounting.Text = cSpecMeter.ElectronicsMounting
             Else
                 cboM23ElectronicsMounting.Text = GetComboData(dsDataSetM23Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting)
             End If

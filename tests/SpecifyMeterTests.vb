@@ -170,6 +170,23 @@ Public Class SpecifyMeterTests
             Raise(f.txtM22ElectronicsMountingM22, "OnLostFocus", EventArgs.Empty)
             Assert.Equal("Cable Length Error", seen(0))
             Assert.Equal("DVH-V401SR(17)DH10", f.txtModelCode.Text)
+            ' Remote meters shown again after a local meter of their type keep their mounting.
+            AnswerNextDialog("Yes")
+            f.cboM22ParentModelNumber.SelectedIndex = 1
+            f.cboM23ElectronicsMounting.Text = "remote incl. LCD Display IP 65 / Nema 4"
+            f.txtM23ElectronicsMounting.Text = "12"
+            Raise(f.txtM23ElectronicsMounting, "OnLostFocus", EventArgs.Empty)
+            AnswerNextDialog("Yes")
+            f.cboM23ParentModelNumber.SelectedIndex = 0
+            AnswerNextDialog("Yes")
+            f.cboM22ParentModelNumber.SelectedIndex = 1
+            f.btnPrevious.PerformClick()
+            f.btnPrevious.PerformClick()
+            Assert.Equal("DVE-VS12DH10A", f.txtModelCode.Text)
+            Assert.Equal("12", Meter(2).ElectronicsMounting)
+            f.btnPrevious.PerformClick()
+            Assert.Equal("DVH-V401SR(17)DH10", f.txtModelCode.Text)
+            Assert.Equal("R(17)", Meter(1).ElectronicsMounting)
         End Using
     End Sub
 
