@@ -81,6 +81,7 @@ Partial Public Class frmSpecifyMeter
         cboM23ProcessFluid.Text = cboM23ProcessFluid.Items(0)
         cboM23ProbeLength.Text = cboM23ProbeLength.Items(0)
         cboM23ElectronicsMounting.Text = cboM23ElectronicsMounting.Items(0)
+        txtM23ElectronicsMounting.Text = "L"
         cboM23InputPower.Text = cboM23InputPower.Items(0)
         cboM23ProcessTemperature.Text = cboM23ProcessTemperature.Items(0)
     End Sub

@@ -72,6 +72,7 @@ Partial Public Class frmSpecifyMeter
                 txtM23ElectronicsMounting.Text = cSpecMeter.ElectronicsMounting
             Else
                 cboM23ElectronicsMounting.Text = GetComboData(dsDataSetM23Features, "ElectronicsMounting", cSpecMeter.ElectronicsMounting)
+                txtM23ElectronicsMounting.Text = cSpecMeter.ElectronicsMounting
             End If
 
             cboM23DisplayOption.Text = GetComboData(dsDataSetM23Features, "DisplayOption", cSpecMeter.DisplayOptions)

@@ -187,6 +187,19 @@ Public Class SpecifyMeterTests
             f.btnPrevious.PerformClick()
             Assert.Equal("DVH-V401SR(17)DH10", f.txtModelCode.Text)
             Assert.Equal("R(17)", Meter(1).ElectronicsMounting)
+            ' A local DVE shown or added after a remote DVE stays local.
+            f.btnNext.PerformClick()
+            f.btnNext.PerformClick()
+            f.btnNext.PerformClick()
+            Assert.Equal("DVE-VSLDH10A", f.txtModelCode.Text)
+            Assert.Equal("L", Meter(4).ElectronicsMounting)
+            f.btnPrevious.PerformClick()
+            f.btnPrevious.PerformClick()
+            AnswerNextDialog("Yes")
+            f.cboM23ParentModelNumber.SelectedIndex = 0
+            AnswerNextDialog("Yes")
+            f.cboM22ParentModelNumber.SelectedIndex = 1
+            Assert.Equal("L", Meter(6).ElectronicsMounting)
         End Using
     End Sub
 
